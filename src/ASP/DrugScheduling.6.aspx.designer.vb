@@ -1,0 +1,286 @@
+Option Explicit On
+
+Namespace ASP
+Partial Public Class ns_drugscheduling_aspx
+    Inherits Global.NS_DrugScheduling
+
+    Public Sub __DataBind__control130(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim container As System.Web.UI.WebControls.RepeaterItem
+        Dim target As System.Web.UI.DataBoundLiteralControl = CType(sender, System.Web.UI.DataBoundLiteralControl)
+        container = CType(target.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
+        target.SetDataBoundString(0, System.Convert.ToString(container.DataItem("ItemTime"), System.Globalization.CultureInfo.CurrentCulture))
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control131() As System.Web.UI.WebControls.ImageButton
+        Dim __ctrl As System.Web.UI.WebControls.ImageButton = New System.Web.UI.WebControls.ImageButton()
+        __ctrl.TemplateControl = Me
+        __ctrl.ApplyStyleSheetSkin(Me)
+        __ctrl.ImageUrl = "../Img/Edit.png"
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("Style", "padding: 0px")
+        __ctrl.CommandName = "EditRow"
+        __ctrl.CssClass = "NewButton"
+        __ctrl.ID = "BtnEdit"
+        __ctrl.ToolTip = "Edit Item"
+        AddHandler __ctrl.DataBinding, AddressOf Me.__DataBinding__control131
+        Return __ctrl
+    End Function
+
+    Public Sub __DataBinding__control131(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim container As System.Web.UI.WebControls.RepeaterItem
+        Dim target As System.Web.UI.WebControls.ImageButton = CType(sender, System.Web.UI.WebControls.ImageButton)
+        container = CType(target.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
+        target.CommandArgument = System.Convert.ToString(container.DataItem("ItemSlno"), System.Globalization.CultureInfo.CurrentCulture)
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control132() As System.Web.UI.WebControls.ImageButton
+        Dim __ctrl As System.Web.UI.WebControls.ImageButton = New System.Web.UI.WebControls.ImageButton()
+        __ctrl.TemplateControl = Me
+        __ctrl.ApplyStyleSheetSkin(Me)
+        __ctrl.ID = "BtnCancel"
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("title", "Clear")
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("Style", "padding: 0px; cursor: pointer;")
+        __ctrl.CssClass = "NewButton"
+        __ctrl.ImageUrl = "../Img/Clear.png"
+        __ctrl.ToolTip = "Delete Row"
+        __ctrl.CommandName = "DeleteRow"
+        AddHandler __ctrl.DataBinding, AddressOf Me.__DataBinding__control132
+        Return __ctrl
+    End Function
+
+    Public Sub __DataBinding__control132(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim container As System.Web.UI.WebControls.RepeaterItem
+        Dim target As System.Web.UI.WebControls.ImageButton = CType(sender, System.Web.UI.WebControls.ImageButton)
+        container = CType(target.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
+        target.CommandArgument = System.Convert.ToString(container.DataItem("ItemSlno"), System.Globalization.CultureInfo.CurrentCulture)
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Sub __BuildControl__control126(ByVal __ctrl As System.Web.UI.Control)
+        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+
+        __parser.AddParsedSubObject(CType(__BuildControl__control127(), System.Web.UI.Control))
+        __parser.AddParsedSubObject(CType(__BuildControl__control128(), System.Web.UI.Control))
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                                "))
+        __parser.AddParsedSubObject(CType(__BuildControl__control129(), System.Web.UI.Control))
+        __parser.AddParsedSubObject(CType(__BuildControl__control130(), System.Web.UI.Control))
+        __parser.AddParsedSubObject(CType(__BuildControl__control131(), System.Web.UI.Control))
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                            <td class=''>" & ChrW(13) & ChrW(10) & "                                                "))
+        __parser.AddParsedSubObject(CType(__BuildControl__control132(), System.Web.UI.Control))
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                        </tr>" & ChrW(13) & ChrW(10) & "                                    "))
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control134() As System.Web.UI.HtmlControls.HtmlInputHidden
+        Dim __ctrl As System.Web.UI.HtmlControls.HtmlInputHidden = New System.Web.UI.HtmlControls.HtmlInputHidden()
+        __ctrl.TemplateControl = Me
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
+        __ctrl.ID = "hdnFooterSlno"
+        Return __ctrl
+    End Function
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control135() As System.Web.UI.HtmlControls.HtmlInputText
+        Dim __ctrl As System.Web.UI.HtmlControls.HtmlInputText = New System.Web.UI.HtmlControls.HtmlInputText()
+        __ctrl.TemplateControl = Me
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "text")
+        __ctrl.ID = "txtInsulDropTime"
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("placeholder", "dd/MM/yyyy Hr:Min AM/PM")
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 90%;")
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "InsulDoseTime")
+        Return __ctrl
+    End Function
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control136() As System.Web.UI.WebControls.ImageButton
+        Dim __ctrl As System.Web.UI.WebControls.ImageButton = New System.Web.UI.WebControls.ImageButton()
+        __ctrl.TemplateControl = Me
+        __ctrl.ApplyStyleSheetSkin(Me)
+        __ctrl.ImageUrl = "../Img/OK.png"
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("Style", "padding: 1px")
+        __ctrl.CommandName = "AddRow"
+        __ctrl.CssClass = "NewButton"
+        __ctrl.ID = "ExtrFoodBtnAdd"
+        __ctrl.ToolTip = "Add Item"
+        __ctrl.TabIndex = 14S
+        Return __ctrl
+    End Function
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control137() As System.Web.UI.WebControls.ImageButton
+        Dim __ctrl As System.Web.UI.WebControls.ImageButton = New System.Web.UI.WebControls.ImageButton()
+        __ctrl.TemplateControl = Me
+        __ctrl.ApplyStyleSheetSkin(Me)
+        __ctrl.ImageUrl = "../Img/Clear.png"
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("Style", "padding: 0px")
+        __ctrl.CommandName = "ClearTxt"
+        __ctrl.CssClass = "NewButton"
+        __ctrl.ID = "ExtrFoodBtnClear"
+        __ctrl.ToolTip = "Clear"
+        __ctrl.TabIndex = 15S
+        Return __ctrl
+    End Function
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Sub __BuildControl__control133(ByVal __ctrl As System.Web.UI.Control)
+        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                        <tr>" & ChrW(13) & ChrW(10) & "                                            <td>" & ChrW(13) & ChrW(10) & "                                                "))
+        __parser.AddParsedSubObject(CType(__BuildControl__control134(), System.Web.UI.Control))
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                            <td>" & ChrW(13) & ChrW(10) & "                                                "))
+        __parser.AddParsedSubObject(CType(__BuildControl__control135(), System.Web.UI.Control))
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                            <td class='' style=""width: 10px"">" & ChrW(13) & ChrW(10) & "                                                "))
+        __parser.AddParsedSubObject(CType(__BuildControl__control136(), System.Web.UI.Control))
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                            <td class='' style=""width: 10px"">" & ChrW(13) & ChrW(10) & "                                                "))
+        __parser.AddParsedSubObject(CType(__BuildControl__control137(), System.Web.UI.Control))
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                        </tr>" & ChrW(13) & ChrW(10) & "                                        </table>" & ChrW(13) & ChrW(10) & "                                    "))
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControlrptr_InsulineDropFreqTime() As System.Web.UI.WebControls.Repeater
+        Dim __ctrl As System.Web.UI.WebControls.Repeater = New System.Web.UI.WebControls.Repeater()
+        Me.rptr_InsulineDropFreqTime = __ctrl
+        __ctrl.TemplateControl = Me
+        __ctrl.HeaderTemplate = New System.Web.UI.CompiledTemplateBuilder(New System.Web.UI.BuildTemplateMethod(AddressOf Me.__BuildControl__control125))
+        __ctrl.ItemTemplate = New System.Web.UI.CompiledTemplateBuilder(New System.Web.UI.BuildTemplateMethod(AddressOf Me.__BuildControl__control126))
+        __ctrl.FooterTemplate = New System.Web.UI.CompiledTemplateBuilder(New System.Web.UI.BuildTemplateMethod(AddressOf Me.__BuildControl__control133))
+        __ctrl.ID = "rptr_InsulineDropFreqTime"
+        Return __ctrl
+    End Function
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Sub __BuildControl__control138(ByVal __ctrl As System.Web.UI.Control)
+        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+
+        __parser.AddParsedSubObject(CType(Me.CreateResourceBasedLiteralControl(4636, 2261, True), System.Web.UI.Control))
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control140() As System.Web.UI.HtmlControls.HtmlInputHidden
+        Dim __ctrl As System.Web.UI.HtmlControls.HtmlInputHidden = New System.Web.UI.HtmlControls.HtmlInputHidden()
+        __ctrl.TemplateControl = Me
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
+        __ctrl.ID = "hdnRowNumber"
+        AddHandler __ctrl.DataBinding, AddressOf Me.__DataBinding__control140
+        Return __ctrl
+    End Function
+
+    Public Sub __DataBinding__control140(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim container As System.Web.UI.WebControls.RepeaterItem
+        Dim target As System.Web.UI.HtmlControls.HtmlInputHidden = CType(sender, System.Web.UI.HtmlControls.HtmlInputHidden)
+        container = CType(target.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
+        target.Value = System.Convert.ToString(container.DataItem("RowNo"), System.Globalization.CultureInfo.CurrentCulture)
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control141() As System.Web.UI.HtmlControls.HtmlInputHidden
+        Dim __ctrl As System.Web.UI.HtmlControls.HtmlInputHidden = New System.Web.UI.HtmlControls.HtmlInputHidden()
+        __ctrl.TemplateControl = Me
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
+        __ctrl.ID = "hdnDBSlno"
+        AddHandler __ctrl.DataBinding, AddressOf Me.__DataBinding__control141
+        Return __ctrl
+    End Function
+
+    Public Sub __DataBinding__control141(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim container As System.Web.UI.WebControls.RepeaterItem
+        Dim target As System.Web.UI.HtmlControls.HtmlInputHidden = CType(sender, System.Web.UI.HtmlControls.HtmlInputHidden)
+        container = CType(target.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
+        target.Value = System.Convert.ToString(container.DataItem("PDC_SLNO"), System.Globalization.CultureInfo.CurrentCulture)
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control142() As System.Web.UI.HtmlControls.HtmlInputHidden
+        Dim __ctrl As System.Web.UI.HtmlControls.HtmlInputHidden = New System.Web.UI.HtmlControls.HtmlInputHidden()
+        __ctrl.TemplateControl = Me
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
+        __ctrl.ID = "hdnMedCode"
+        AddHandler __ctrl.DataBinding, AddressOf Me.__DataBinding__control142
+        Return __ctrl
+    End Function
+
+    Public Sub __DataBinding__control142(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim container As System.Web.UI.WebControls.RepeaterItem
+        Dim target As System.Web.UI.HtmlControls.HtmlInputHidden = CType(sender, System.Web.UI.HtmlControls.HtmlInputHidden)
+        container = CType(target.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
+        target.Value = System.Convert.ToString(container.DataItem("IT_CODE"), System.Globalization.CultureInfo.CurrentCulture)
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control143() As System.Web.UI.HtmlControls.HtmlInputHidden
+        Dim __ctrl As System.Web.UI.HtmlControls.HtmlInputHidden = New System.Web.UI.HtmlControls.HtmlInputHidden()
+        __ctrl.TemplateControl = Me
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
+        __ctrl.ID = "hdnMedDesc"
+        AddHandler __ctrl.DataBinding, AddressOf Me.__DataBinding__control143
+        Return __ctrl
+    End Function
+
+    Public Sub __DataBinding__control143(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim container As System.Web.UI.WebControls.RepeaterItem
+        Dim target As System.Web.UI.HtmlControls.HtmlInputHidden = CType(sender, System.Web.UI.HtmlControls.HtmlInputHidden)
+        container = CType(target.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
+        target.Value = System.Convert.ToString(container.DataItem("ITC_DESC"), System.Globalization.CultureInfo.CurrentCulture)
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control144() As System.Web.UI.HtmlControls.HtmlInputHidden
+        Dim __ctrl As System.Web.UI.HtmlControls.HtmlInputHidden = New System.Web.UI.HtmlControls.HtmlInputHidden()
+        __ctrl.TemplateControl = Me
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
+        __ctrl.ID = "hdnScheduleDate"
+        AddHandler __ctrl.DataBinding, AddressOf Me.__DataBinding__control144
+        Return __ctrl
+    End Function
+
+    Public Sub __DataBinding__control144(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim container As System.Web.UI.WebControls.RepeaterItem
+        Dim target As System.Web.UI.HtmlControls.HtmlInputHidden = CType(sender, System.Web.UI.HtmlControls.HtmlInputHidden)
+        container = CType(target.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
+        target.Value = System.Convert.ToString(container.DataItem("PDD_DATE_TIME"), System.Globalization.CultureInfo.CurrentCulture)
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control145() As System.Web.UI.HtmlControls.HtmlInputHidden
+        Dim __ctrl As System.Web.UI.HtmlControls.HtmlInputHidden = New System.Web.UI.HtmlControls.HtmlInputHidden()
+        __ctrl.TemplateControl = Me
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "hidden")
+        __ctrl.ID = "hdnExternalMedicine"
+        AddHandler __ctrl.DataBinding, AddressOf Me.__DataBinding__control145
+        Return __ctrl
+    End Function
+
+    Public Sub __DataBinding__control145(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim container As System.Web.UI.WebControls.RepeaterItem
+        Dim target As System.Web.UI.HtmlControls.HtmlInputHidden = CType(sender, System.Web.UI.HtmlControls.HtmlInputHidden)
+        container = CType(target.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
+        target.Value = System.Convert.ToString(container.DataItem("ExternalMedicine"), System.Globalization.CultureInfo.CurrentCulture)
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Private Function __BuildControl__control146() As System.Web.UI.DataBoundLiteralControl
+        Dim __ctrl As System.Web.UI.DataBoundLiteralControl = New System.Web.UI.DataBoundLiteralControl(16, 15)
+        __ctrl.TemplateControl = Me
+        __ctrl.SetStaticString(0, ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(1, "</div>" & ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td class=""DescColoum"" style=""text-align: left; word-wrap: break-word;white-space:normal;"">" & ChrW(13) & ChrW(10) & "                                            <div>" & ChrW(13) & ChrW(10) & "                                                ")
+        __ctrl.SetStaticString(2, ChrW(13) & ChrW(10) & "                                            </div>" & ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td class=""DescColoum"" style=""text-align: left;  word-wrap: break-word;white-space:normal;"">" & ChrW(13) & ChrW(10) & "                                            <div>" & ChrW(13) & ChrW(10) & "                                                ")
+        __ctrl.SetStaticString(3, ChrW(13) & ChrW(10) & "                                            </div>" & ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;"">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(4, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;white-space:normal;"">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(5, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;white-space:normal;"">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(6, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;"">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(7, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;"">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(8, ChrW(13) & ChrW(10) & "                                             ")
+        __ctrl.SetStaticString(9, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: right;"">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(10, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: right;"">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(11, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;padding-left:1%;"">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(12, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                         <td style=""text-align: left;display:none"">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(13, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: right; "">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(14, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: right;"">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(15, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style="""">" & ChrW(13) & ChrW(10) & "                                            ")
+        AddHandler __ctrl.DataBinding, AddressOf Me.__DataBind__control146
+        Return __ctrl
+    End Function
+
+End Class
+End Namespace

@@ -1,4 +1,3 @@
-Imports System.Web
 Imports System.Web.Caching
 Imports System.Web.SessionState
 Imports System.Web.Security
@@ -6,22 +5,12 @@ Imports System.Web.Profile
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
-Imports DatamateFx40.Mediware.CAS.Domain
-Imports DatamateFx40.Mediware.CAS.Core
+Imports Cylaza.Sysatro.CAS.Domain
+Imports Cylaza.Sysatro.CAS.Core
 
 Namespace ASP
 Partial Public Class ns_drugscheduling_aspx
     Inherits Global.NS_DrugScheduling
-
-    Protected WithEvents hdn_PDC_SLNO As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdn_IT_CODE As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdn_PDD_DATE As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdn_ExtMedicine As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdnDisconReason As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     <DebuggerNonUserCode()>
     Private Function __BuildControlhdn_PDC_SLNO() As HtmlInputHidden

@@ -9,51 +9,6 @@ Namespace ASP
 Partial Public Class ns_drugscheduling_aspx
     Inherits Global.NS_DrugScheduling
 
-    '''<summary>
-    '''Rptr_DrugSchedule control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents Rptr_DrugSchedule As Global.System.Web.UI.WebControls.Repeater
-
-    '''<summary>
-    '''Rptr_TimeTable control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents Rptr_TimeTable As Global.System.Web.UI.WebControls.Repeater
-
-    '''<summary>
-    '''Div_DosageTimeTable control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents Div_DosageTimeTable As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    '''<summary>
-    '''btnAppendInsulDropFreqData control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents btnAppendInsulDropFreqData As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
-    '''<summary>
-    '''txtinsulDropDosage control.
-    '''</summary>
-    '''<remarks>
-    '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-behind file.
-    '''</remarks>
-    Protected WithEvents txtinsulDropDosage As Global.System.Web.UI.HtmlControls.HtmlTextArea
-
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Function __BuildControl__control113() As HtmlInputCheckBox
         Dim ctrl As HtmlInputCheckBox = New HtmlInputCheckBox()

@@ -9,82 +9,11 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope()>
 Partial Public Class ns_drugscheduling_aspx
     Inherits Global.NS_DrugScheduling
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared __initialized As Boolean
     Private Shared __stringResource As Object
     Private Shared __fileDependencies As Object
-
-    Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead
-
-    Protected WithEvents DrugSchedulingAspx_ScriptManager As Global.System.Web.UI.ScriptManager
-
-    Protected WithEvents txtDiscontReason As Global.System.Web.UI.HtmlControls.HtmlTextArea
-
-    Protected WithEvents UpdateProgress1 As Global.System.Web.UI.UpdateProgress
-
-    Protected WithEvents hdn_pageState As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdnFilterOption As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdnfreqType As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdnBrouhtDrugSch As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdnFreqSelection As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdnScheduleAlert As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents divconfirmation As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents hidDrugScheduleColumn As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hidEnablePharmReq As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents divLbl_pId As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents divLbl_PatientName As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents div_DoctorName As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents cmbDoctor As Global.System.Web.UI.WebControls.DropDownList
-
-    Protected WithEvents divLbl_IpNo As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents divLbl_AdmitDate As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents divLbl_NursingStation As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents divLbl_RoomType As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents Div_Room As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents divLbl_BedNo As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents hidSave As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents chkDispAllGeneric As Global.System.Web.UI.HtmlControls.HtmlInputCheckBox
-
-    Protected WithEvents hdn_GenSearch As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents chkDispAllMedicine As Global.System.Web.UI.HtmlControls.HtmlInputCheckBox
-
-    Protected WithEvents hdn_MedSearch As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents cmbPharmacy As Global.System.Web.UI.WebControls.DropDownList
-
-    Protected WithEvents div_PharList As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents hdn_PharCode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents btn_MedSearch As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
-    Protected WithEvents lblSendRequest As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-    Protected WithEvents hdnStateDoCode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdnActionState As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    Protected WithEvents hdnPageState As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     <DebuggerNonUserCode()>
     Public Sub New()

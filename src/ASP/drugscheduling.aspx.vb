@@ -123,8 +123,8 @@ Partial Public Class ns_drugscheduling_aspx
         Dim Container As System.Web.UI.WebControls.RepeaterItem
         Dim __ctrl As System.Web.UI.HtmlControls.HtmlInputHidden
         __ctrl = CType(sender, System.Web.UI.HtmlControls.HtmlInputHidden)
-        ' The cast assumes this control sits directly in a repeater item. Reusing the handler
-        ' outside rptr_History's item template would fail the cast here.
+        ' The cast assumes this control sits directly in a repeater item, as in today's schedule's
+        ' item template.
         Container = CType(__ctrl.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
         ' RowNo is the row's position key. The buttons' CommandArgument carries the same value, so
         ' a command handler can match the clicked row to these hidden fields.
@@ -371,6 +371,116 @@ Partial Public Class ns_drugscheduling_aspx
         __ctrl.ItemTemplate = New System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control139)
         __ctrl.FooterTemplate = New System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control152)
         __ctrl.ID = "rptr_History"
+        Return __ctrl
+    End Function
+
+    ''' <summary>
+    ''' Builds one row of today's schedule: the row's keys in hidden fields, its text, the continue button,
+    ''' then the stop button, the approval icons and the approval codes in the last cell. The history row's
+    ''' buttons, icons and fields serve here as well: their bindings read the same columns.
+    ''' </summary>
+    <DebuggerNonUserCode()> _
+    Private Sub __BuildControl__control154(ByVal __ctrl As Control)
+        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    <tr>" & vbCrLf & "                                        <td style=""text-align: left;"">"))
+        __parser.AddParsedSubObject(__BuildControl__control155)
+        __parser.AddParsedSubObject(__BuildControl__control156)
+        __parser.AddParsedSubObject(__BuildControl__control157)
+        __parser.AddParsedSubObject(__BuildControl__control158)
+        __parser.AddParsedSubObject(__BuildControl__control144)
+        __parser.AddParsedSubObject(__BuildControl__control145)
+        __parser.AddParsedSubObject(__BuildControl__control159)
+        __parser.AddParsedSubObject(__BuildControl__control147)
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""padding-left: 2px;"">"))
+        __parser.AddParsedSubObject(__BuildControl__control148)
+        __parser.AddParsedSubObject(__BuildControl__control149)
+        __parser.AddParsedSubObject(__BuildControl__control150)
+        __parser.AddParsedSubObject(__BuildControl__control151)
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                        </td>" & vbCrLf & "                                    </tr>"))
+
+    End Sub
+
+    <DebuggerNonUserCode()> _
+    Private Function __BuildControl__control159() As System.Web.UI.DataBoundLiteralControl
+        Dim __ctrl As New System.Web.UI.DataBoundLiteralControl(14, 13)
+        __ctrl.TemplateControl = Me
+        __ctrl.SetStaticString(0, vbCrLf & "                                            ")
+        __ctrl.SetStaticString(1, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td class=""DescColoum"" style=""text-align: left;white-space:normal;"">")
+        __ctrl.SetStaticString(2, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td class=""DescColoum"" style=""text-align: left;white-space:normal;"">")
+        __ctrl.SetStaticString(3, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: left;"">")
+        __ctrl.SetStaticString(4, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: left;"">")
+        __ctrl.SetStaticString(5, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: left;"">")
+        __ctrl.SetStaticString(6, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: left;"">")
+        __ctrl.SetStaticString(7, " ")
+        __ctrl.SetStaticString(8, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: right;"">")
+        __ctrl.SetStaticString(9, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: right;display:none;"">")
+        __ctrl.SetStaticString(10, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: left;padding-left:1%;"">")
+        __ctrl.SetStaticString(11, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: right;display:none"">")
+        __ctrl.SetStaticString(12, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: right;"">")
+        __ctrl.SetStaticString(13, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""padding-left: 2px;"">")
+        AddHandler __ctrl.DataBinding, New System.EventHandler(AddressOf Me.__DataBind__control159)
+        Return __ctrl
+    End Function
+
+    Public Sub __DataBind__control159(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim __ctrl As System.Web.UI.DataBoundLiteralControl = CType(sender, System.Web.UI.DataBoundLiteralControl)
+        Dim Container As System.Web.UI.WebControls.RepeaterItem = CType(__ctrl.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
+        Dim columns() As String = {"RowNo", "CMC_DESC", "ITC_DESC", "OTHER_DESC", "ScheduleStartDate", "ScheduleEndDate", "PDN_DAYS", "PeriodTypeDesc", "PDN_QTY", "PDN_GIVQTY", "ScheduledBy", "PTC_GIVENBY"}
+        For index As Integer = 0 To columns.Length - 1
+            __ctrl.SetDataBoundString(index, System.Convert.ToString(Container.DataItem(columns(index)), System.Globalization.CultureInfo.CurrentCulture))
+        Next
+        __ctrl.SetDataBoundString(12, System.Convert.ToString(IIf(Container.DataItem("PDC_BROUGHTDRUG") = "Y", "<span class='Legend LGShadow Priority' title='Brought Drug' style='float:none;background-color:rgba(243,101,5,1);color:white;padding: 2px; width: 16px; height: 16px;font-size:8px;font-weight:bold;'>BD</span>", ""), System.Globalization.CultureInfo.CurrentCulture))
+
+    End Sub
+
+    <DebuggerNonUserCode()> _
+    Private Function __BuildControlrptr_TableScheduledToday() As System.Web.UI.WebControls.Repeater
+        Dim __ctrl As New System.Web.UI.WebControls.Repeater
+        Me.rptr_TableScheduledToday = __ctrl
+        __ctrl.TemplateControl = Me
+        __ctrl.HeaderTemplate = New System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control153)
+        __ctrl.ItemTemplate = New System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control154)
+        __ctrl.FooterTemplate = New System.Web.UI.CompiledTemplateBuilder(AddressOf Me.__BuildControl__control152)
+        __ctrl.ID = "rptr_TableScheduledToday"
+        Return __ctrl
+    End Function
+
+    <DebuggerNonUserCode()> _
+    Private Function __BuildControldivOtherAdviceData() As System.Web.UI.HtmlControls.HtmlGenericControl
+        Dim __ctrl As New System.Web.UI.HtmlControls.HtmlGenericControl("div")
+        Me.divOtherAdviceData = __ctrl
+        __ctrl.TemplateControl = Me
+        __ctrl.ID = "divOtherAdviceData"
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "width: 100%; max-height: 140px; overflow-y: auto;")
+        CType(__ctrl, System.Web.UI.IParserAccessor).AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
+        Return __ctrl
+    End Function
+
+    <DebuggerNonUserCode()> _
+    Private Function __BuildControlViewButton() As System.Web.UI.HtmlControls.HtmlInputButton
+        Dim __ctrl As New System.Web.UI.HtmlControls.HtmlInputButton
+        Me.ViewButton = __ctrl
+        __ctrl.TemplateControl = Me
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("type", "button")
+        __ctrl.ID = "ViewButton"
+        __ctrl.Value = "View Previous"
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "NewButton")
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("onclick", "DisplayPreviousEntryView()")
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", " height: 30px; width: 100px; display: none")
+        Return __ctrl
+    End Function
+
+    <DebuggerNonUserCode()> _
+    Private Function __BuildControlbtSave() As System.Web.UI.WebControls.Button
+        Dim __ctrl As New System.Web.UI.WebControls.Button
+        Me.btSave = __ctrl
+        __ctrl.TemplateControl = Me
+        __ctrl.ApplyStyleSheetSkin(Me)
+        __ctrl.ID = "btSave"
+        __ctrl.Text = "Save[Alt+S]"
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "NewButton")
+        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", " height: 30px; width: 100px;")
         Return __ctrl
     End Function
 

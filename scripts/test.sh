@@ -1,0 +1,15 @@
+#!/usr/bin/env bash
+# Installs what is missing, builds the page and its tests, and runs the tests (xunit under Mono).
+set -eu
+cd "$(dirname "$0")/.."
+bash scripts/setup.sh
+dotnet build tests/Tests.vbproj -nologo -v:q
+export MONO_IOMAP=all
+status=0
+mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Tests.dll | tee tests/bin/output.txt || status=$?
+summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' tests/bin/output.txt | tail -1)
+if [ -n "$summary" ]; then
+    set -- $(echo "$summary" | tr -dc '0-9 ')
+    echo "$(( $1 - $2 - $3 - $4 )) passed, $(( $2 + $3 )) failed, $4 skipped"
+fi
+exit $status

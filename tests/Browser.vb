@@ -66,10 +66,15 @@ Public Class Browser
                 writer.Write(Body)
             End Using
         End If
-        Using response As HttpWebResponse = request.GetResponse(), reader As New StreamReader(response.GetResponseStream())
-            Html = reader.ReadToEnd()
-            Url = response.ResponseUri.ToString
-        End Using
+        Try
+            Using response As HttpWebResponse = request.GetResponse(), reader As New StreamReader(response.GetResponseStream())
+                Html = reader.ReadToEnd()
+                Url = response.ResponseUri.ToString
+            End Using
+        Catch ex As WebException When ex.Response IsNot Nothing
+            Dim text As String = New StreamReader(ex.Response.GetResponseStream()).ReadToEnd()
+            Throw New WebException(ex.Message & " " & Regex.Replace(Regex.Replace(text, "(?s)<(style|script).*?</\1>|<[^>]*>", " "), "\s+", " "), ex)
+        End Try
         ReadForm()
         Return Html
     End Function

@@ -10,7 +10,7 @@ Namespace Cylaza.Sysatro.CAS.Core
         Private Function GetScheduleList(ByVal IpNo As String, ByVal DayCondition As String, ByVal DateFormat As String) As DataTable
             Return Db.GetTable("SELECT S.PDC_SLNO, COALESCE(G.CMC_DESC, GE.CMC_DESC, '') AS CMC_DESC, " &
                 "CASE WHEN S.EMN_CODE > 0 THEN CAST(S.EMN_CODE AS TEXT) ELSE S.IT_CODE END AS IT_CODE, COALESCE(I.ITC_DESC, E.EMC_DESC) AS ITC_DESC, " &
-                "S.DOSAGE_DESC || COALESCE(', ' || R.MRC_DESC, '') || COALESCE(', ' || NULLIF(S.REMARKS, ''), '') AS OTHER_DESC, S.PDN_QTY, " &
+                "S.DOSAGE_DESC || COALESCE(', ' || R.MRC_DESC, '') || COALESCE(', ' || NULLIF(TRIM(S.REMARKS), ''), '') AS OTHER_DESC, S.PDN_QTY, " &
                 "strftime('%d/%m/%Y', S.SCH_DATE) AS PDD_DATE_TIME, S.PDN_DAYS, S.PDC_COMPLETED, S.BROUGHT_DRUG AS PDC_BROUGHTDRUG, " &
                 "(SELECT COALESCE(SUM(PDN_QTY), 0) FROM DRUG_SCHEDULE_DOSE WHERE PDC_SLNO = S.PDC_SLNO AND GIVEN = 'Y') AS PDN_GIVQTY, " &
                 DateFormat.Replace("{0}", "S.START_DATE") & " AS ScheduleStartDate, " & DateFormat.Replace("{0}", "S.END_DATE") & " AS ScheduleEndDate, " &
@@ -43,6 +43,42 @@ Namespace Cylaza.Sysatro.CAS.Core
         Public Function GetAllOtherAdviceForPatient(ByVal PtNo As String, ByVal AdmitDate As Date) As DataTable
             Return Db.GetTable("SELECT D.DOC_NAME AS DocName, strftime('%d/%m/%Y', A.VIS_DATE) AS VisDate, A.ADVICE AS OtherAdvice " &
                 "FROM OTHER_ADVICE A JOIN DOCTOR D ON D.DO_CODE = A.DO_CODE WHERE A.PT_NO = @p0 AND A.VIS_DATE >= @p1 ORDER BY A.VIS_DATE", PtNo, AdmitDate)
+        End Function
+
+        ' Generics whose name is like the filter: the doctor's favourites (those of a favourite brand) or, with ShowAll, all.
+        Public Function GetGenericList(ByVal Filter As String, ByVal DoCode As String, ByVal ShowAll As Boolean) As DataTable
+            Return Db.GetTable("SELECT G.CM_CODE AS Code, G.CMC_DESC AS Name FROM GENERIC G WHERE G.CMC_DESC LIKE @p0 AND (@p1 OR EXISTS " &
+                "(SELECT 1 FROM DOC_FAVOURITE F JOIN ITEM I ON I.IT_CODE = F.IT_CODE WHERE F.DO_CODE = @p2 AND I.CM_CODE = G.CM_CODE)) " &
+                "ORDER BY G.CMC_DESC LIMIT 50", Filter, ShowAll, DoCode)
+        End Function
+
+        ' Brands of the generic (any, where none is given) whose name is like the filter: the doctor's favourites or,
+        ' with ShowAll, all; with External the external medicines instead, whose code is their number.
+        Public Function GetMedicineList(ByVal Filter As String, ByVal GenericCode As String, ByVal DoCode As String, ByVal ShowAll As Boolean, ByVal External As Boolean) As DataTable
+            If External Then
+                Return Db.GetTable("SELECT CAST(E.EMN_CODE AS TEXT) AS Code, E.EMC_DESC AS Name, E.CATAGORY AS Categ, E.STRENGTH AS Strength, " &
+                    "E.UOM_CODE AS UomCode, U.UOM_DESC AS Uom, 'Y' AS External FROM EXT_MEDICINE E LEFT JOIN UOM U ON U.UOM_CODE = E.UOM_CODE " &
+                    "WHERE E.EMC_DESC LIKE @p0 AND (@p1 = '' OR E.CM_CODE = @p1) ORDER BY E.EMC_DESC LIMIT 50", Filter, If(GenericCode, ""))
+            End If
+            Return Db.GetTable("SELECT I.IT_CODE AS Code, I.ITC_DESC AS Name, I.CATAGORY AS Categ, I.STRENGTH AS Strength, I.UOM_CODE AS UomCode, " &
+                "U.UOM_DESC AS Uom, 'N' AS External FROM ITEM I LEFT JOIN UOM U ON U.UOM_CODE = I.UOM_CODE WHERE I.ITC_DESC LIKE @p0 " &
+                "AND (@p1 = '' OR I.CM_CODE = @p1) AND (@p2 OR I.IT_CODE IN (SELECT IT_CODE FROM DOC_FAVOURITE WHERE DO_CODE = @p3)) " &
+                "ORDER BY I.ITC_DESC LIMIT 50", Filter, If(GenericCode, ""), ShowAll, DoCode)
+        End Function
+
+        ' Units, frequencies (with their numeric code), routes or remarks whose name is like the filter.
+        Public Function GetDictionaryList(ByVal Mode As String, ByVal Filter As String) As DataTable
+            Select Case Mode
+                Case "UOM"
+                    Return Db.GetTable("SELECT UOM_CODE AS Code, UOM_DESC AS Name FROM UOM WHERE UOM_DESC LIKE @p0 ORDER BY UOM_DESC", Filter)
+                Case "FREQUENCY"
+                    Return Db.GetTable("SELECT FM_CODE AS Code, FMC_DESC AS Name, FMN_DSCODE AS DSCode FROM FREQUENCY WHERE FMC_DESC LIKE @p0 ORDER BY FMN_DSCODE", Filter)
+                Case "ROUTE"
+                    Return Db.GetTable("SELECT MR_CODE AS Code, MRC_DESC AS Name FROM ROUTE WHERE MRC_DESC LIKE @p0 ORDER BY MRC_DESC", Filter)
+                Case "REMARKS"
+                    Return Db.GetTable("SELECT RM_CODE AS Code, RMC_DESC AS Name FROM REMARKS WHERE RMC_DESC LIKE @p0 ORDER BY RMC_DESC", Filter)
+            End Select
+            Return New DataTable
         End Function
 
         ' The dose times of a frequency: FMC_DESC, FMN_TIME (hh:mm tt).

@@ -28,6 +28,10 @@ Public Class Browser
         End Set
     End Property
 
+    Public Function Has(ByVal Name As String) As Boolean
+        Return Controls.Any(Function(c) c(0) = Name OrElse c(0).EndsWith("$" & Name))
+    End Function
+
     ' Posts the form back as the click of a button, an image button, or (with PostBack) a __doPostBack link.
     Public Function Click(ByVal Name As String, Optional ByVal PostBack As Boolean = False) As String
         Dim control As String() = Find(Name)
@@ -50,8 +54,11 @@ Public Class Browser
         Return Send(New Uri(New Uri(Url), action).ToString, String.Join("&", posted))
     End Function
 
+    ' A field by its whole name, by the end of its name, or as "Repeater$Name" by its repeater and the end of its name.
     Private Function Find(ByVal Name As String) As String()
-        Dim found = Controls.Where(Function(c) c(0) = Name OrElse c(0).EndsWith("$" & Name)).ToList
+        Dim found = Controls.Where(Function(c) c(0) = Name).ToList
+        If found.Count = 0 Then found = Controls.Where(Function(c) c(0).EndsWith("$" & Name.Split("$"c).Last) AndAlso
+            (Not Name.Contains("$") OrElse c(0).StartsWith(Name.Split("$"c).First & "$"))).ToList
         If found.Count <> 1 Then Throw New InvalidOperationException(found.Count & " form fields are named " & Name)
         Return found(0)
     End Function
@@ -91,7 +98,7 @@ Public Class Browser
             Dim name As String = Attribute(tag, "name")
             If name Is Nothing OrElse Attribute(tag, "disabled") IsNot Nothing Then Continue For
             Dim type As String = If(Attribute(tag, "type"), "text").ToLower
-            Dim value As String = If(Attribute(tag, "value"), "")
+            Dim value As String = If(Attribute(tag, "value"), If(type = "checkbox", "on", ""))
             Dim posted As Boolean = type <> "checkbox" OrElse Attribute(tag, "checked") IsNot Nothing
             If tag.StartsWith("<textarea", StringComparison.OrdinalIgnoreCase) Then
                 type = "textarea"

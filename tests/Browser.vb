@@ -3,8 +3,8 @@ Imports System.Net
 Imports System.Text.RegularExpressions
 Imports System.Web
 
-' Drives the page as a browser does without script: opens it (through the sign-in), reads its form, and
-' posts the whole form back with the fields a test sets and the control it clicks.
+' Drives the page as a browser does: opens it (through the sign-in), reads its form, and posts the whole form
+' back with the fields a test sets and the control it clicks, disabled fields too, as the page's UpdatePanel does.
 Public Class Browser
     Private ReadOnly Cookies As New CookieContainer
     Private Controls As New List(Of String())   ' name, type, value, checked
@@ -96,7 +96,7 @@ Public Class Browser
         For Each match As Match In Regex.Matches(Html, "<input\b[^>]*>|<textarea\b[^>]*>(.*?)</textarea>|<select\b[^>]*>(.*?)</select>", RegexOptions.Singleline Or RegexOptions.IgnoreCase)
             Dim tag As String = Regex.Match(match.Value, "^<[^>]*>").Value
             Dim name As String = Attribute(tag, "name")
-            If name Is Nothing OrElse Attribute(tag, "disabled") IsNot Nothing Then Continue For
+            If name Is Nothing Then Continue For
             Dim type As String = If(Attribute(tag, "type"), "text").ToLower
             Dim value As String = If(Attribute(tag, "value"), If(type = "checkbox", "on", ""))
             Dim posted As Boolean = type <> "checkbox" OrElse Attribute(tag, "checked") IsNot Nothing

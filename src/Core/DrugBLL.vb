@@ -10,7 +10,7 @@ Namespace Cylaza.Sysatro.CAS.Core
         Private Function GetScheduleList(ByVal IpNo As String, ByVal DayCondition As String, ByVal DateFormat As String) As DataTable
             Return Db.GetTable("SELECT S.PDC_SLNO, COALESCE(G.CMC_DESC, GE.CMC_DESC, '') AS CMC_DESC, " &
                 "CASE WHEN S.EMN_CODE > 0 THEN CAST(S.EMN_CODE AS TEXT) ELSE S.IT_CODE END AS IT_CODE, COALESCE(I.ITC_DESC, E.EMC_DESC) AS ITC_DESC, " &
-                "S.DOSAGE_DESC || COALESCE(', ' || R.MRC_DESC, '') || COALESCE(', ' || NULLIF(TRIM(S.REMARKS), ''), '') AS OTHER_DESC, S.PDN_QTY, " &
+                "S.DOSAGE_DESC || COALESCE(', ' || R.MRC_DESC, '') || COALESCE(', ' || NULLIF(TRIM(S.REMARKS, ' ' || char(9, 10, 13)), ''), '') AS OTHER_DESC, S.PDN_QTY, " &
                 "strftime('%d/%m/%Y', S.SCH_DATE) AS PDD_DATE_TIME, S.PDN_DAYS, S.PDC_COMPLETED, S.BROUGHT_DRUG AS PDC_BROUGHTDRUG, " &
                 "(SELECT COALESCE(SUM(PDN_QTY), 0) FROM DRUG_SCHEDULE_DOSE WHERE PDC_SLNO = S.PDC_SLNO AND GIVEN = 'Y') AS PDN_GIVQTY, " &
                 DateFormat.Replace("{0}", "S.START_DATE") & " AS ScheduleStartDate, " & DateFormat.Replace("{0}", "S.END_DATE") & " AS ScheduleEndDate, " &

@@ -27,7 +27,7 @@ Public Class HostFixture
                 request.AllowAutoRedirect = False
                 request.GetResponse().Close()
                 Exit Do
-            Catch ex As WebException When ex.Response Is Nothing AndAlso Date.Now - started < TimeSpan.FromSeconds(90)
+            Catch ex As WebException When Date.Now - started < TimeSpan.FromSeconds(90)
                 Threading.Thread.Sleep(500)
             End Try
         Loop

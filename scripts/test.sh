@@ -6,7 +6,7 @@ bash scripts/setup.sh
 dotnet build tests/Tests.vbproj -nologo -v:q
 export MONO_IOMAP=all
 status=0
-mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Tests.dll | tee tests/bin/output.txt || status=$?
+timeout 1200 mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Tests.dll -noappdomain -parallel none | tee tests/bin/output.txt || status=$?
 summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*' tests/bin/output.txt | tail -1)
 if [ -n "$summary" ]; then
     set -- $(echo "$summary" | tr -dc '0-9 ')

@@ -14,7 +14,7 @@ Public Class HostFixture
     Private ReadOnly Host As Process
 
     Public Sub New()
-        Dim repo As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", ".."))
+        Dim repo As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(HostFixture).Assembly.Location), "..", ".."))
         Root = Path.Combine(Path.GetTempPath(), "drugscheduling-" & Guid.NewGuid().ToString("N"))
         CopyFolder(Path.Combine(repo, "src"), Root)
         Dim port As Integer = FreePort()

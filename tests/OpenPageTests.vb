@@ -8,7 +8,7 @@ Public Class OpenPageTests
     <Fact>
     Public Sub OpensWithBannerListsAndAdvice()
         OpenPage()
-        Assert.EndsWith("/NS/DrugScheduling.aspx?IpNo=IP2001&Pt_No=P1001&DoCode=D001&AdmitDate=" & Date.Today.AddDays(-3).ToString("dd/MM/yyyy"), Page.Url)
+        Assert.EndsWith("/NS/DrugScheduling.aspx?IpNo=IP2001&Pt_No=P1001&DoCode=D001&AdmitDate=" & Date.Today.AddDays(-3).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture), Page.Url)
         Dim banner As String = TextOf("divPatientBanner", "divOptions")
         Assert.Contains("Ravi Menon, M/ 45Y 3M", banner)
         Assert.Contains("Private Room Room Room 204 Bed No B-12", banner)

@@ -7,11 +7,11 @@ Public Class SaveTests
 
     Private Function Doses(ByVal Brand As String) As String()
         Return Host.Query("SELECT D.PDD_DATE FROM DRUG_SCHEDULE_DOSE D JOIN DRUG_SCHEDULE S ON S.PDC_SLNO = D.PDC_SLNO WHERE S.IT_CODE = '" & Brand &
-            "' AND S.PDC_SLNO > 3 ORDER BY D.PDD_DATE").Rows.Cast(Of DataRow).Select(Function(row) CDate(row(0)).ToString("yyyy-MM-dd HH:mm")).ToArray
+            "' AND S.PDC_SLNO > 3 ORDER BY D.PDD_DATE").Rows.Cast(Of DataRow).Select(Function(row) CDate(row(0)).ToString("yyyy-MM-dd HH:mm", Globalization.CultureInfo.InvariantCulture)).ToArray
     End Function
 
     Private Shared Function Tomorrow(ByVal Days As Integer, ByVal Hour As Integer) As String
-        Return Date.Today.AddDays(1 + Days).AddHours(Hour).ToString("yyyy-MM-dd HH:mm")
+        Return Date.Today.AddDays(1 + Days).AddHours(Hour).ToString("yyyy-MM-dd HH:mm", Globalization.CultureInfo.InvariantCulture)
     End Function
 
     <Fact>
@@ -22,8 +22,8 @@ Public Class SaveTests
         Page.Click("btSave")
         Assert.Contains("ShowError('Info','Drug Scheduled');", Page.Html)
         Dim today As String = TextOf("tblScheduledToday", "divOtherAdvice")
-        Assert.Contains("Calpol 500 Twice a day, Oral " & Date.Today.AddDays(1).ToString("dd/MM/yyyy") & " 08:00:00 AM " &
-                        Date.Today.AddDays(2).ToString("dd/MM/yyyy") & " 08:00:00 PM 2 Days 1", today)
+        Assert.Contains("Calpol 500 Twice a day, Oral " & Date.Today.AddDays(1).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 08:00:00 AM " &
+                        Date.Today.AddDays(2).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 08:00:00 PM 2 Days 1", today)
         Assert.Contains("Emeset 4 Three times a day, Oral", today)
         Assert.Equal({Tomorrow(0, 8), Tomorrow(0, 20), Tomorrow(1, 8), Tomorrow(1, 20)}, Doses("IT001"))
         Assert.Equal({Tomorrow(0, 8), Tomorrow(0, 14), Tomorrow(0, 20)}, Doses("IT006"))

@@ -16,7 +16,8 @@ Namespace Cylaza.Sysatro.CAS.Core
             Return Date.TryParseExact(Convert.ToString(Value).Trim, Format, CultureInfo.InvariantCulture, DateTimeStyles.None, Result)
         End Function
 
-        ' Scripts run in the order they are registered, after a full load or a partial postback alike.
+        ' Scripts run in the order they are registered, after a full load or a partial postback alike; each is
+        ' wrapped in its script tags (the callers' Flag asks for nothing else).
         Public Sub RunScript(ByVal Page As Page, ByVal Script As String, ByVal Flag As Boolean)
             Dim count As Integer = CInt(If(Page.Items("RunScript"), 0)) + 1
             Page.Items("RunScript") = count

@@ -8,7 +8,7 @@ fastcgi=${3:-$((port + 1))}
 run=$(mktemp -d)
 chmod 755 "$run"
 sed -e "s|@ROOT@|$root|g" -e "s|@PORT@|$port|g" -e "s|@FASTCGI@|$fastcgi|g" -e "s|@RUN@|$run|g" \
-    "$(dirname "$0")/nginx.conf" > "$run/nginx.conf"
+    -e "s|@USER@|$(id -un) $(id -gn)|g" "$(dirname "$0")/nginx.conf" > "$run/nginx.conf"
 MONO_IOMAP=all fastcgi-mono-server4 /applications=/:"$root"/ /socket=tcp:127.0.0.1:"$fastcgi" > "$run/mono.log" 2>&1 &
 mono=$!
 nginx -c "$run/nginx.conf" -g 'daemon off;' &

@@ -52,7 +52,8 @@ Public Class FooterTests
     Public Sub InsulinTimesAreAddedOnceEach()
         OpenPage()
         FillFooter("IT004", "OD")
-        Assert.Contains("InsulDropFrequenctSetDiv()", Page.Html)
+        Dim firstTime As Date = Date.ParseExact(Page.Field("rptr_InsulineDropFreqTime$ctl01$hdnItemTime"), "dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
+        Assert.InRange(firstTime, Date.Now.AddMinutes(-2), Date.Now)
         Page.Field("txtinsulDropDosage") = "6 units before meals"
         Page.Field("txtInsulDropTime") = At(Date.Today.AddHours(22))
         Page.Click("rptr_InsulineDropFreqTime$ExtrFoodBtnAdd")

@@ -37,8 +37,12 @@ Public Class HostFixture
         File.Delete(Path.Combine(Root, "App_Data", "cas.db"))
     End Sub
 
-    Public Function Query(ByVal Sql As String) As DataTable
+    ' Runs the SQL on the test's database, its values bound in order to @p0, @p1, ...
+    Public Function Query(ByVal Sql As String, ParamArray Values() As Object) As DataTable
         Using connection As New SqliteConnection("Data Source=" & Path.Combine(Root, "App_Data", "cas.db")), command As New SqliteCommand(Sql, connection)
+            For index As Integer = 0 To Values.Length - 1
+                command.Parameters.AddWithValue("@p" & index, Values(index))
+            Next
             connection.Open()
             Dim data As New DataSet With {.EnforceConstraints = False}
             data.Load(command.ExecuteReader(), LoadOption.OverwriteChanges, "Result")

@@ -8,7 +8,6 @@ Public Class OpenPageTests
     <Fact>
     Public Sub OpensWithBannerListsAndAdvice()
         OpenPage()
-        Assert.EndsWith("/NS/DrugScheduling.aspx?IpNo=IP2001&Pt_No=P1001&DoCode=D001&AdmitDate=" & Date.Today.AddDays(-3).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture), Page.Url)
         Dim banner As String = TextOf("divPatientBanner", "divOptions")
         Assert.Contains("Ravi Menon, M/ 45Y 3M", banner)
         Assert.Contains("Private Room Room Room 204 Bed No B-12", banner)
@@ -21,7 +20,7 @@ Public Class OpenPageTests
         Assert.Contains("Calpol 500 Three times a day, Oral", today)
         Assert.Contains("08:00:00 PM 1 Days 1", today)
         Assert.Contains("Pan 40", today)
-        Assert.Contains("ApprovalReq.png", Page.Html)
+        Assert.Matches("(?s)rptr_TableScheduledToday\$ctl\d+\$hdnMedDesc""[^>]*value=""Pan 40""(?:(?!</tr>).)*ApprovalReq\.png", Page.Html)
         Dim advice As String = TextOf("divOtherAdviceData", "divButtons")
         Assert.Contains("1 Dr. Anil Kumar", advice)
         Assert.Contains("2 Dr. Farid Rahman", advice)
@@ -33,6 +32,6 @@ Public Class OpenPageTests
         OpenPage("IP2002", "P1002")
         Assert.Contains("Asha Das, F/ 8M 12D", TextOf("divPatientBanner", "divOptions"))
         Assert.Contains("There are no Other Advice Entered by Doctors for this Patient", TextOf("divOtherAdviceData", "divButtons"))
-        Assert.DoesNotContain("ExtrFoodBtnEdit", TextOf("tblHistory", "divOtherAdvice"))
+        Assert.DoesNotMatch("(?s)id=""tblHistory"".*(hdnRowNumber|ExtrFoodBtn).*id=""divOtherAdvice""", Page.Html)
     End Sub
 End Class

@@ -34,8 +34,8 @@ Public MustInherit Class PageTest
     Protected Sub FillFooter(ByVal Brand As String, Optional ByVal Frequency As String = "BD", Optional ByVal Period As String = "2",
                           Optional ByVal PeriodType As String = "D", Optional ByVal Time As Date = Nothing)
         Dim drug As DataRow = Host.Query("SELECT I.*, G.CMC_DESC, U.UOM_DESC FROM ITEM I JOIN GENERIC G ON G.CM_CODE = I.CM_CODE " &
-            "JOIN UOM U ON U.UOM_CODE = I.UOM_CODE WHERE I.IT_CODE = '" & Brand & "'").Rows(0)
-        Dim dosage As DataRow = Host.Query("SELECT * FROM FREQUENCY WHERE FM_CODE = '" & Frequency & "'").Rows(0)
+            "JOIN UOM U ON U.UOM_CODE = I.UOM_CODE WHERE I.IT_CODE = @p0", Brand).Rows(0)
+        Dim dosage As DataRow = Host.Query("SELECT * FROM FREQUENCY WHERE FM_CODE = @p0", Frequency).Rows(0)
         Dim fields As New Dictionary(Of String, Object) From {{"txt_FooterGenericType", drug("CMC_DESC")}, {"hdn_FooterGenericCode", drug("CM_CODE")},
             {"txt_FooterMedName", drug("ITC_DESC")}, {"hdn_FooterMedCode", Brand}, {"hdn_FooterCateg", drug("CATAGORY")},
             {"txt_FooterStrength", drug("STRENGTH")}, {"txt_FooterUom", drug("UOM_DESC")}, {"hdn_FooterUomCode", drug("UOM_CODE")},

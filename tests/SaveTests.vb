@@ -6,8 +6,8 @@ Public Class SaveTests
     End Sub
 
     Private Function Doses(ByVal Brand As String) As String()
-        Return Host.Query("SELECT D.PDD_DATE FROM DRUG_SCHEDULE_DOSE D JOIN DRUG_SCHEDULE S ON S.PDC_SLNO = D.PDC_SLNO WHERE S.IT_CODE = '" & Brand &
-            "' AND S.PDC_SLNO > 3 ORDER BY D.PDD_DATE").Rows.Cast(Of DataRow).Select(Function(row) CDate(row(0)).ToString("yyyy-MM-dd HH:mm", Globalization.CultureInfo.InvariantCulture)).ToArray
+        Return Host.Query("SELECT D.PDD_DATE FROM DRUG_SCHEDULE_DOSE D JOIN DRUG_SCHEDULE S ON S.PDC_SLNO = D.PDC_SLNO WHERE S.IT_CODE = @p0 " &
+            "AND S.PDC_SLNO > 3 ORDER BY D.PDD_DATE", Brand).Rows.Cast(Of DataRow).Select(Function(row) CDate(row(0)).ToString("yyyy-MM-dd HH:mm", Globalization.CultureInfo.InvariantCulture)).ToArray
     End Function
 
     Private Shared Function Tomorrow(ByVal Days As Integer, ByVal Hour As Integer) As String

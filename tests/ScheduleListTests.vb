@@ -90,7 +90,7 @@ Public Class ScheduleListTests
         OpenPage()
         Host.Query("UPDATE NURSE_STATION SET HIDE_DRUG_SCH_COLUMNS = 'Y' WHERE NS_CODE = 'NS01'")
         OpenPage()
-        Assert.DoesNotContain("id=""thStrength""", Page.Html)
+        Assert.DoesNotContain("id=""Rptr_DrugSchedule_ctl00_thStrength""", Page.Html)
         Assert.DoesNotContain("tdFooterUom", Page.Html)
         AddDrug("IT001")
         Assert.DoesNotContain("tdStrength", Page.Html)

@@ -3,6 +3,8 @@
 set -eu
 cd "$(dirname "$0")/.."
 bash scripts/setup.sh
+# The tests of the page's script drive Debian's Chromium through its chromedriver.
+dpkg -s chromium chromium-driver > /dev/null 2>&1 || (apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq chromium chromium-driver > /dev/null)
 dotnet build tests/Tests.vbproj -nologo -v:q
 export MONO_IOMAP=all
 status=0

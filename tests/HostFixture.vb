@@ -63,7 +63,7 @@ Public Class HostFixture
             If Not file.EndsWith(".db") AndAlso Not file.EndsWith(".log") Then IO.File.Copy(file, Path.Combine(Target, Path.GetFileName(file)))
         Next
         For Each folder As String In Directory.GetDirectories(Source)
-            If Not {"obj", "node_modules"}.Contains(Path.GetFileName(folder)) Then CopyFolder(folder, Path.Combine(Target, Path.GetFileName(folder)))
+            If Path.GetFileName(folder) <> "obj" Then CopyFolder(folder, Path.Combine(Target, Path.GetFileName(folder)))
         Next
     End Sub
 

@@ -12,10 +12,14 @@ Public MustInherit Class PageTest
         Host.ResetDatabase()
     End Sub
 
-    ' Opens the page for the seed's patient IP2001 (or another), as the hospital system links to it.
+    ' The page's address for the seed's patient IP2001 (or another), as the hospital system links to it.
+    Protected Function PageUrl(Optional ByVal IpNo As String = "IP2001", Optional ByVal PtNo As String = "P1001") As String
+        Return Host.BaseUrl & "NS/DrugScheduling.aspx?IpNo=" & IpNo & "&Pt_No=" & PtNo & "&DoCode=D001&AdmitDate=" &
+            Date.Today.AddDays(-3).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
+    End Function
+
     Protected Function OpenPage(Optional ByVal IpNo As String = "IP2001", Optional ByVal PtNo As String = "P1001") As String
-        Return Page.Open(Host.BaseUrl & "NS/DrugScheduling.aspx?IpNo=" & IpNo & "&Pt_No=" & PtNo & "&DoCode=D001&AdmitDate=" &
-            Date.Today.AddDays(-3).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture))
+        Return Page.Open(PageUrl(IpNo, PtNo))
     End Function
 
     ' The page's text from the element with one ID to the element with another, tags left out.

@@ -66,13 +66,13 @@ Namespace Cylaza.Sysatro.CAS.Core
                 "ORDER BY I.ITC_DESC LIMIT 50", Filter, If(GenericCode, ""), ShowAll, DoCode)
         End Function
 
-        ' Units, frequencies (with their numeric code), routes or remarks whose name is like the filter.
+        ' Units, frequencies (with their numeric code and how long one turn lasts), routes or remarks whose name is like the filter.
         Public Function GetDictionaryList(ByVal Mode As String, ByVal Filter As String) As DataTable
             Select Case Mode
                 Case "UOM"
                     Return Db.GetTable("SELECT UOM_CODE AS Code, UOM_DESC AS Name FROM UOM WHERE UOM_DESC LIKE @p0 ORDER BY UOM_DESC", Filter)
                 Case "FREQUENCY"
-                    Return Db.GetTable("SELECT FM_CODE AS Code, FMC_DESC AS Name, FMN_DSCODE AS DSCode FROM FREQUENCY WHERE FMC_DESC LIKE @p0 ORDER BY FMN_DSCODE", Filter)
+                    Return Db.GetTable("SELECT FM_CODE AS Code, FMC_DESC AS Name, FMN_DSCODE AS DSCode, DURATION AS Duration, DURTYPE AS DurType FROM FREQUENCY WHERE FMC_DESC LIKE @p0 ORDER BY FMN_DSCODE", Filter)
                 Case "ROUTE"
                     Return Db.GetTable("SELECT MR_CODE AS Code, MRC_DESC AS Name FROM ROUTE WHERE MRC_DESC LIKE @p0 ORDER BY MRC_DESC", Filter)
                 Case "REMARKS"

@@ -7,10 +7,6 @@ Public Class AjaxRequest
     Inherits System.Web.UI.Page
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
-        If Request.QueryString("ReqType") <> "EMR-GetMedicine" Then
-            Response.StatusCode = 400
-            Exit Sub
-        End If
         Dim objDrugBLL As New DrugBLL
         Dim filter As String = IIf(Request.QueryString("AnyWhere") = "Y", "%", "") & Request.QueryString("Filter") & "%"
         Dim showAll As Boolean = Request.QueryString("Favourite") = "true"
@@ -26,9 +22,14 @@ Public Class AjaxRequest
 
         Dim datalist As New List(Of Dictionary(Of String, Object))
         For Each row As DataRow In dtblList.Rows
-            datalist.Add(dtblList.Columns.Cast(Of DataColumn).ToDictionary(Function(column) column.ColumnName, Function(column) row(column)))
+            Dim dataitem As New Dictionary(Of String, Object)
+            For Each column As DataColumn In dtblList.Columns
+                dataitem.Add(column.ColumnName, row(column))
+            Next
+            datalist.Add(dataitem)
         Next
+        Dim serializer As New JavaScriptSerializer()
         Response.ContentType = "application/json"
-        Response.Write(New JavaScriptSerializer().Serialize(datalist))
+        Response.Write(serializer.Serialize(datalist))
     End Sub
 End Class

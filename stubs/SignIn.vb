@@ -18,8 +18,6 @@ Public Class SignIn
         For Each name As String In {"UserCode", "OutletCode", "HoCode"}
             context.Session(name) = ConfigurationManager.AppSettings("SignIn." & name)
         Next
-        Dim returnUrl As String = context.Request.QueryString("ReturnUrl")
-        If String.IsNullOrEmpty(returnUrl) OrElse Not returnUrl.StartsWith("/") OrElse returnUrl.StartsWith("//") Then returnUrl = "~/"
-        context.Response.Redirect(returnUrl)
+        context.Response.Redirect(context.Request.QueryString("ReturnUrl"))
     End Sub
 End Class

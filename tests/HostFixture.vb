@@ -23,7 +23,7 @@ Public Class HostFixture
         Dim started As Date = Date.Now
         Do
             Try
-                Dim request As HttpWebRequest = WebRequest.Create(BaseUrl & "SignIn.aspx")
+                Dim request As HttpWebRequest = WebRequest.Create(BaseUrl & "SignIn.aspx?ReturnUrl=/")
                 request.AllowAutoRedirect = False
                 request.GetResponse().Close()
                 Exit Do

@@ -48,7 +48,7 @@ Namespace Cylaza.Sysatro.CAS.Core
             For index As Integer = 0 To If(Values Is Nothing, 0, Values.Length) - 1
                 Dim value As Object = Values(index)
                 If TypeOf value Is Date Then value = CDate(value).ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
-                command.Parameters.AddWithValue("@p" & index, If(value, DBNull.Value))
+                command.Parameters.AddWithValue("@p" & index, IIf(value Is Nothing, DBNull.Value, value))
             Next
             Return command
         End Function

@@ -1,6 +1,7 @@
 Imports System.Globalization
 Imports System.Web
 Imports Cylaza.Sysatro.CAS.Domain
+Imports Mono.Data.Sqlite
 
 Namespace Cylaza.Sysatro.CAS.Core
     Public Class DrugBLL
@@ -58,12 +59,12 @@ Namespace Cylaza.Sysatro.CAS.Core
             If External Then
                 Return Db.GetTable("SELECT CAST(E.EMN_CODE AS TEXT) AS Code, E.EMC_DESC AS Name, E.CATAGORY AS Categ, E.STRENGTH AS Strength, " &
                     "E.UOM_CODE AS UomCode, U.UOM_DESC AS Uom, 'Y' AS External FROM EXT_MEDICINE E LEFT JOIN UOM U ON U.UOM_CODE = E.UOM_CODE " &
-                    "WHERE E.EMC_DESC LIKE @p0 AND (@p1 = '' OR E.CM_CODE = @p1) ORDER BY E.EMC_DESC LIMIT 50", Filter, If(GenericCode, ""))
+                    "WHERE E.EMC_DESC LIKE @p0 AND (@p1 = '' OR E.CM_CODE = @p1) ORDER BY E.EMC_DESC LIMIT 50", Filter, IIf(GenericCode Is Nothing, "", GenericCode))
             End If
             Return Db.GetTable("SELECT I.IT_CODE AS Code, I.ITC_DESC AS Name, I.CATAGORY AS Categ, I.STRENGTH AS Strength, I.UOM_CODE AS UomCode, " &
                 "U.UOM_DESC AS Uom, 'N' AS External FROM ITEM I LEFT JOIN UOM U ON U.UOM_CODE = I.UOM_CODE WHERE I.ITC_DESC LIKE @p0 " &
                 "AND (@p1 = '' OR I.CM_CODE = @p1) AND (@p2 OR I.IT_CODE IN (SELECT IT_CODE FROM DOC_FAVOURITE WHERE DO_CODE = @p3)) " &
-                "ORDER BY I.ITC_DESC LIMIT 50", Filter, If(GenericCode, ""), ShowAll, DoCode)
+                "ORDER BY I.ITC_DESC LIMIT 50", Filter, IIf(GenericCode Is Nothing, "", GenericCode), ShowAll, DoCode)
         End Function
 
         ' Units, frequencies (with their numeric code and how long one turn lasts), routes or remarks whose name is like the filter.
@@ -97,32 +98,36 @@ Namespace Cylaza.Sysatro.CAS.Core
         ' waits for the pharmacist where brought drugs are scheduled; with EnablePharmReq Y the other drugs of the
         ' hospital become a medicine request to the pharmacy.
         Public Function InsertDrugScheduling(ByVal Schedule As DrugScheduleMasterDto, ByVal EnablePharmReq As String) As Boolean
-            Using connection = Db.Open(), transaction = connection.BeginTransaction()
+            Using connection As SqliteConnection = Db.Open(), transaction As SqliteTransaction = connection.BeginTransaction()
                 Try
                     For Each item As DrugScheduleItem In Schedule.DrugItem
-                        Dim interval As Integer = 1
-                        Dim duration As DataTable = GetFrequencyDuration(Val(item.DosageMastDSCode))
-                        If duration.Rows.Count > 0 AndAlso duration.Rows(0)("DURATION") > 1 Then
-                            Dim hours As Double = duration.Rows(0)("DURATION")
-                            Select Case duration.Rows(0)("DURTYPE")
-                                Case "D" : hours *= 24
-                                Case "W" : hours *= 24 * 7
-                                Case "M" : hours *= 24 * 30
-                                Case "Y" : hours *= 24 * 365
+                        Dim days As Integer = 1
+                        Dim dtblFrequencyDuration As DataTable = GetFrequencyDuration(Val(item.DosageMastDSCode))
+                        If dtblFrequencyDuration.Rows.Count > 0 AndAlso dtblFrequencyDuration.Rows(0)("DURATION") > 1 Then
+                            Dim NofHours As Double = dtblFrequencyDuration.Rows(0)("DURATION")
+                            Select Case dtblFrequencyDuration.Rows(0)("DURTYPE")
+                                Case "D"
+                                    NofHours = NofHours * 24
+                                Case "W"
+                                    NofHours = NofHours * 24 * 7
+                                Case "M"
+                                    NofHours = NofHours * 24 * 30
+                                Case "Y"
+                                    NofHours = NofHours * 24 * 365
                             End Select
-                            interval = Math.Ceiling(hours / 24)
+                            days = Math.Ceiling(NofHours / 24)
                         End If
                         Dim times As New List(Of Date)(item.FreqTime)
                         If times.Count = 0 Then times.Add(item.ScheduleTime)
                         Dim doses As New List(Of Date)
-                        For day As Integer = 0 To If(item.OnceOnly, 0, Math.Max(item.DaysToGive, 1) - 1)
+                        For day As Integer = 0 To IIf(item.OnceOnly, 0, item.DaysToGive - 1)
                             For Each doseTime As Date In times
-                                doses.Add(doseTime.AddDays(day * interval))
+                                doses.Add(doseTime.AddDays(day * days))
                                 If item.OnceOnly Then Exit For
                             Next
                         Next
                         doses.Sort()
-                        Dim approval As String = If(item.BroughtDrug AndAlso Schedule.EnableBroughtDrugSchedule = "Y", "Y", "N")
+                        Dim approval As String = IIf(item.BroughtDrug And Schedule.EnableBroughtDrugSchedule = "Y", "Y", "N")
                         Db.Execute(connection, transaction, "INSERT INTO DRUG_SCHEDULE (IP_NO, PT_NO, PH_CODE, DO_CODE, REF_DO_CODE, US_CODE, OU_CODE, HO_CODE, " &
                             "SCH_DATE, CM_CODE, IT_CODE, EMN_CODE, STRENGTH, UOM_CODE, FREQ_TEXT, DOSAGE_DESC, FM_CODE, FMN_DSCODE, MR_CODE, DOSE_QTY, PDN_QTY, " &
                             "REMARKS, RM_CODE, PDN_DAYS, PERIOD_TYPE, TOTAL, STATUS, MARKED, BROUGHT_DRUG, ONCE_ONLY, START_DATE, END_DATE, APPROVED) VALUES " &
@@ -131,13 +136,13 @@ Namespace Cylaza.Sysatro.CAS.Core
                             Schedule.IP_NO, Schedule.PT_NO, Schedule.PH_CODE, Schedule.DO_CODE, Schedule.refDocode, Schedule.US_CODE, Schedule.OU_CODE,
                             Schedule.MultiHospitalCode, Schedule.ScheduleDate, item.GenCode, item.ItemCode, item.ExternalMedicineCode, item.MedStrength,
                             item.MedUomCode, item.Freqtext, item.DosageDesc, item.FreqCode, Val(item.DosageMastDSCode), item.RouteCode, item.DoseQty, item.Qty,
-                            item.Remarks, item.RemarksCode, item.Period, item.PeriodType, item.TotalToGive, item.PresStatus, If(item.DrugMarked, "Y", "N"),
-                            If(item.BroughtDrug, "Y", "N"), If(item.OnceOnly, "Y", "N"), doses(0), doses(doses.Count - 1), approval)
+                            item.Remarks, item.RemarksCode, item.Period, item.PeriodType, item.TotalToGive, item.PresStatus, IIf(item.DrugMarked, "Y", "N"),
+                            IIf(item.BroughtDrug, "Y", "N"), IIf(item.OnceOnly, "Y", "N"), doses(0), doses(doses.Count - 1), approval)
                         Dim slno As Object = Db.Scalar(connection, transaction, "SELECT last_insert_rowid()")
                         For Each dose As Date In doses
                             Db.Execute(connection, transaction, "INSERT INTO DRUG_SCHEDULE_DOSE (PDC_SLNO, PDD_DATE, PDN_QTY) VALUES (@p0, @p1, @p2)", slno, dose, item.Qty)
                         Next
-                        If EnablePharmReq = "Y" AndAlso Not item.BroughtDrug AndAlso item.ExternalMedicineCode = 0 Then
+                        If EnablePharmReq = "Y" And Not item.BroughtDrug And item.ExternalMedicineCode = 0 Then
                             Db.Execute(connection, transaction, "INSERT INTO PHARMACY_REQUEST (PH_CODE, IP_NO, PDC_SLNO, IT_CODE, QTY, US_CODE, REQ_DATE) " &
                                 "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", Schedule.PH_CODE, Schedule.IP_NO, slno, item.ItemCode, item.TotalToGive, Schedule.US_CODE, Schedule.ScheduleDate)
                         End If
@@ -175,7 +180,7 @@ Namespace Cylaza.Sysatro.CAS.Core
         ' Removes a schedule of which nothing was given, with its dose times and medicine request.
         Public Function DeleteDrugPrescription(ByVal IpNo As String, ByVal ItemCode As String, ByVal PDC_SLNO As String, ByVal DeleteDate As String, ByVal ExternalMedicine As String) As Boolean
             If Not GetIfNotMedMarked(IpNo, ItemCode, PDC_SLNO, ExternalMedicine) Then Return False
-            Using connection = Db.Open(), transaction = connection.BeginTransaction()
+            Using connection As SqliteConnection = Db.Open(), transaction As SqliteTransaction = connection.BeginTransaction()
                 Db.Execute(connection, transaction, "DELETE FROM DRUG_SCHEDULE_DOSE WHERE PDC_SLNO = @p0", Val(PDC_SLNO))
                 Db.Execute(connection, transaction, "DELETE FROM PHARMACY_REQUEST WHERE PDC_SLNO = @p0", Val(PDC_SLNO))
                 Db.Execute(connection, transaction, "DELETE FROM DRUG_SCHEDULE WHERE " & ScheduleKey, IpNo, ItemCode, Val(PDC_SLNO), ExternalMedicine)
@@ -186,7 +191,7 @@ Namespace Cylaza.Sysatro.CAS.Core
 
         ' Ends a running schedule: completed, with the reason, who stopped it and when; its doses not yet given are dropped.
         Public Function StopDrugPrescription(ByVal IpNo As String, ByVal ItemCode As String, ByVal PDC_SLNO As String, ByVal PDD_DATE As String, ByVal ExternalMedicine As String, ByVal Reason As String) As Boolean
-            Using connection = Db.Open(), transaction = connection.BeginTransaction()
+            Using connection As SqliteConnection = Db.Open(), transaction As SqliteTransaction = connection.BeginTransaction()
                 Dim stopped As Integer = Db.Execute(connection, transaction, "UPDATE DRUG_SCHEDULE SET PDC_COMPLETED = 'Y', STOP_REASON = @p4, STOPPED_BY = @p5, " &
                     "STOP_DATE = @p6 WHERE PDC_COMPLETED = 'N' AND " & ScheduleKey, IpNo, ItemCode, Val(PDC_SLNO), ExternalMedicine, Reason,
                     HttpContext.Current.Session("UserCode"), Date.Now)

@@ -8,7 +8,7 @@ Namespace Cylaza.Sysatro.CAS.Core
     Public Class GenFunction
 
         Public Function GetDateString(ByVal Value As Object, ByVal Format As String) As String
-            If Value Is Nothing OrElse IsDBNull(Value) Then Return ""
+            If Value Is Nothing Or IsDBNull(Value) Then Return ""
             Return CDate(Value).ToString(Format, CultureInfo.InvariantCulture)
         End Function
 
@@ -19,7 +19,7 @@ Namespace Cylaza.Sysatro.CAS.Core
         ' Scripts run in the order they are registered, after a full load or a partial postback alike; each is
         ' wrapped in its script tags (the callers' Flag asks for nothing else).
         Public Sub RunScript(ByVal Page As Page, ByVal Script As String, ByVal Flag As Boolean)
-            Dim count As Integer = CInt(If(Page.Items("RunScript"), 0)) + 1
+            Dim count As Integer = IIf(Page.Items("RunScript") Is Nothing, 0, Page.Items("RunScript")) + 1
             Page.Items("RunScript") = count
             ScriptManager.RegisterStartupScript(Page, Page.GetType(), "RunScript" & count, Script, True)
         End Sub
@@ -32,7 +32,7 @@ Namespace Cylaza.Sysatro.CAS.Core
 
         Public Sub CheckSession()
             Dim context As HttpContext = HttpContext.Current
-            If context.Session("UserCode") Is Nothing OrElse context.Session("OutletCode") Is Nothing OrElse context.Session("HoCode") Is Nothing Then
+            If context.Session("UserCode") Is Nothing Or context.Session("OutletCode") Is Nothing Or context.Session("HoCode") Is Nothing Then
                 context.Response.Redirect(ConfigurationManager.AppSettings("SignInUrl") & "?ReturnUrl=" & HttpUtility.UrlEncode(context.Request.RawUrl))
             End If
         End Sub

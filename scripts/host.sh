@@ -6,7 +6,6 @@ root=$(cd "$1" && pwd)
 port=$2
 fastcgi=${3:-$((port + 1))}
 run=$(mktemp -d)
-chmod 755 "$run"
 sed -e "s|@ROOT@|$root|g" -e "s|@PORT@|$port|g" -e "s|@FASTCGI@|$fastcgi|g" -e "s|@RUN@|$run|g" \
     -e "s|@USER@|$(id -un) $(id -gn)|g" "$(dirname "$0")/nginx.conf" > "$run/nginx.conf"
 MONO_IOMAP=all fastcgi-mono-server4 /applications=/:"$root"/ /socket=tcp:127.0.0.1:"$fastcgi" > "$run/mono.log" 2>&1 &

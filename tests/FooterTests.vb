@@ -16,7 +16,7 @@ Public Class FooterTests
         Assert.Equal("[{""Code"":""G001"",""Name"":""Paracetamol""}]", LookUp("Mode=GENERIC&Filter=par&Favourite=false"))
         Assert.Equal("[{""Code"":""IT001"",""Name"":""Calpol 500"",""Categ"":""T"",""Strength"":""500 mg"",""UomCode"":""U01"",""Uom"":""Tablet"",""External"":""N""}]",
                      LookUp("Mode=MEDICINE&Filter=&Favourite=false&Generic=G001&External=false"))
-        Assert.Equal("[{""Code"":""TDS"",""Name"":""Three times a day"",""DSCode"":3,""Duration"":1,""DurType"":""D""}]", LookUp("Mode=FREQUENCY&Filter=three"))
+        Assert.Equal("[{""Code"":""TDS"",""Name"":""Three times a day"",""DSCode"":3,""Days"":1}]", LookUp("Mode=FREQUENCY&Filter=three"))
         Assert.Equal("[{""Code"":""R03"",""Name"":""Subcutaneous""}]", LookUp("Mode=ROUTE&Filter=sub"))
     End Sub
 

@@ -67,13 +67,20 @@ Namespace Cylaza.Sysatro.CAS.Core
                 "ORDER BY I.ITC_DESC LIMIT 50", Filter, IIf(GenericCode Is Nothing, "", GenericCode), ShowAll, DoCode)
         End Function
 
-        ' Units, frequencies (with their numeric code and how long one turn lasts), routes or remarks whose name is like the filter.
+        ' Units, frequencies (with their numeric code and the days one turn lasts), routes or remarks whose name is like the filter.
         Public Function GetDictionaryList(ByVal Mode As String, ByVal Filter As String) As DataTable
             Select Case Mode
                 Case "UOM"
                     Return Db.GetTable("SELECT UOM_CODE AS Code, UOM_DESC AS Name FROM UOM WHERE UOM_DESC LIKE @p0 ORDER BY UOM_DESC", Filter)
                 Case "FREQUENCY"
-                    Return Db.GetTable("SELECT FM_CODE AS Code, FMC_DESC AS Name, FMN_DSCODE AS DSCode, DURATION AS Duration, DURTYPE AS DurType FROM FREQUENCY WHERE FMC_DESC LIKE @p0 ORDER BY FMN_DSCODE", Filter)
+                    Dim dtblFrequency As DataTable = Db.GetTable("SELECT FM_CODE AS Code, FMC_DESC AS Name, FMN_DSCODE AS DSCode, DURATION, DURTYPE FROM FREQUENCY WHERE FMC_DESC LIKE @p0 ORDER BY FMN_DSCODE", Filter)
+                    dtblFrequency.Columns.Add("Days", GetType(Integer))
+                    For Each row As DataRow In dtblFrequency.Rows
+                        row("Days") = FrequencyDays(row("DURATION"), row("DURTYPE"))
+                    Next
+                    dtblFrequency.Columns.Remove("DURATION")
+                    dtblFrequency.Columns.Remove("DURTYPE")
+                    Return dtblFrequency
                 Case "ROUTE"
                     Return Db.GetTable("SELECT MR_CODE AS Code, MRC_DESC AS Name FROM ROUTE WHERE MRC_DESC LIKE @p0 ORDER BY MRC_DESC", Filter)
                 Case "REMARKS"
@@ -92,6 +99,23 @@ Namespace Cylaza.Sysatro.CAS.Core
             Return Db.GetTable("SELECT DURATION, DURTYPE FROM FREQUENCY WHERE FMN_DSCODE = @p0", DosageMastDSCode)
         End Function
 
+        ' The days one turn of a frequency lasts, as SaveData counts them: a duration of more than one (hours,
+        ' days, weeks, months, years) in whole days, rounded up; else one day.
+        Private Function FrequencyDays(ByVal Duration As Double, ByVal DurationType As String) As Integer
+            Dim NofHours As Double = Duration
+            Select Case DurationType
+                Case "D"
+                    NofHours = Duration * 24
+                Case "W"
+                    NofHours = Duration * 24 * 7
+                Case "M"
+                    NofHours = Duration * 24 * 30
+                Case "Y"
+                    NofHours = Duration * 24 * 365
+            End Select
+            Return IIf(Duration > 1, Math.Ceiling(NofHours / 24), 1)
+        End Function
+
         ' Stores each drug as a schedule of the patient with its dose times, in one transaction: on each of its
         ' days to give (a frequency that lasts several days leaves that many days between them), at each of its
         ' frequency times, or at its schedule time when it has none; once only gives one dose. A brought drug
@@ -103,19 +127,8 @@ Namespace Cylaza.Sysatro.CAS.Core
                     For Each item As DrugScheduleItem In Schedule.DrugItem
                         Dim days As Integer = 1
                         Dim dtblFrequencyDuration As DataTable = GetFrequencyDuration(Val(item.DosageMastDSCode))
-                        If dtblFrequencyDuration.Rows.Count > 0 AndAlso dtblFrequencyDuration.Rows(0)("DURATION") > 1 Then
-                            Dim NofHours As Double = dtblFrequencyDuration.Rows(0)("DURATION")
-                            Select Case dtblFrequencyDuration.Rows(0)("DURTYPE")
-                                Case "D"
-                                    NofHours = NofHours * 24
-                                Case "W"
-                                    NofHours = NofHours * 24 * 7
-                                Case "M"
-                                    NofHours = NofHours * 24 * 30
-                                Case "Y"
-                                    NofHours = NofHours * 24 * 365
-                            End Select
-                            days = Math.Ceiling(NofHours / 24)
+                        If dtblFrequencyDuration.Rows.Count > 0 Then
+                            days = FrequencyDays(dtblFrequencyDuration.Rows(0)("DURATION"), dtblFrequencyDuration.Rows(0)("DURTYPE"))
                         End If
                         Dim times As New List(Of Date)(item.FreqTime)
                         If times.Count = 0 Then times.Add(item.ScheduleTime)

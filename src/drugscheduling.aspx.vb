@@ -80,20 +80,20 @@ Public Class NS_DrugScheduling
             Dim Strage As String = "<span>"
             Strage = Strage & HttpUtility.HtmlEncode(objInPatientDtlDtbl.Rows(0).Item("Gender") + "/ ")
 
-            If Not IsDBNull(objInPatientDtlDtbl.Rows(0).Item("YearAge")) And objInPatientDtlDtbl.Rows(0).Item("YearAge") > 0 Then
+            If Not IsDBNull(objInPatientDtlDtbl.Rows(0).Item("YearAge")) AndAlso objInPatientDtlDtbl.Rows(0).Item("YearAge") > 0 Then
                 If Strage <> "" Then
                     Strage = Strage + ""
                 End If
                 Strage = Strage + objInPatientDtlDtbl.Rows(0).Item("YearAge").ToString + "Y "
             End If
-            If Not IsDBNull(objInPatientDtlDtbl.Rows(0).Item("MonthAge")) And objInPatientDtlDtbl.Rows(0).Item("MonthAge") > 0 Then
+            If Not IsDBNull(objInPatientDtlDtbl.Rows(0).Item("MonthAge")) AndAlso objInPatientDtlDtbl.Rows(0).Item("MonthAge") > 0 Then
                 If Strage <> "" Then
                     Strage = Strage + ""
                 End If
                 Strage = Strage + objInPatientDtlDtbl.Rows(0).Item("MonthAge").ToString + "M "
             End If
 
-            If Not IsDBNull(objInPatientDtlDtbl.Rows(0).Item("DayAge")) And objInPatientDtlDtbl.Rows(0).Item("DayAge") > 0 Then
+            If Not IsDBNull(objInPatientDtlDtbl.Rows(0).Item("DayAge")) AndAlso objInPatientDtlDtbl.Rows(0).Item("DayAge") > 0 Then
                 If Strage <> "" Then
                     Strage = Strage + ""
                 End If
@@ -652,7 +652,7 @@ Public Class NS_DrugScheduling
             Html = Html + "<th style='text-align:left;width:10%'>Doctor</th>"
             Html = Html + "<th style='text-align:left;width:10%'>Date</th>"
             Html = Html + "<th style='text-align:left;width:80%'>Advice</th>"
-            Html = Html + "<tr>"
+            Html = Html + "</tr>"
             Html = Html + "</thead>"
             Dim Slno As Integer
             Slno = 1
@@ -663,7 +663,7 @@ Public Class NS_DrugScheduling
                 Html = Html & "<td style='text-align:left;  vertical-align: top;'>" & HttpUtility.HtmlEncode("Dr. " & DocAdvRow("DocName")) & "</td>"
                 Html = Html & "<td style='text-align:left;  vertical-align: top;'>" & HttpUtility.HtmlEncode("" & DocAdvRow("VisDate")) & "</td>"
                 Html = Html & "<td style='text-align:left;  vertical-align: top;'>" & "<span style='  white-space: pre-wrap;word-break: break-word;'>" & HttpUtility.HtmlEncode("" & DocAdvRow("OtherAdvice")) & "</span></td>"
-                Html = Html + "<tr>"
+                Html = Html + "</tr>"
                 Slno += 1
             Next
             Html = Html + "</tbody>"
@@ -821,7 +821,7 @@ Public Class NS_DrugScheduling
                         Exit Sub
                     End If
 
-                    If DirectCast(BSctrl.FindControl("txt_FooterDay"), HtmlControls.HtmlInputText).Value <= 0 Then
+                    If Not IsNumeric(DirectCast(BSctrl.FindControl("txt_FooterDay"), HtmlControls.HtmlInputText).Value) OrElse DirectCast(BSctrl.FindControl("txt_FooterDay"), HtmlControls.HtmlInputText).Value <= 0 Then
                         genFN.RunScript(Me, "ShowError('Warning','Period must be greater than Zero');", False)
                         DirectCast(BSctrl.FindControl("txt_FooterDay"), HtmlControls.HtmlInputText).Focus()
                         genFN.RunScript(Me, "ResetRepeaters();", False)

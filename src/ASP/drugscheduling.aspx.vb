@@ -44,15 +44,15 @@ Partial Public Class ns_drugscheduling_aspx
         
         __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                            "))
         
-        Dim hdnApproved As System.Web.UI.HtmlControls.HtmlInputHidden
-        hdnApproved = __BuildControl__control144
-        __parser.AddParsedSubObject(hdnApproved)
+        Dim hdnScheduleDate As System.Web.UI.HtmlControls.HtmlInputHidden
+        hdnScheduleDate = __BuildControl__control144
+        __parser.AddParsedSubObject(hdnScheduleDate)
         
         __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                            "))
         
-        Dim hdnRejected As System.Web.UI.HtmlControls.HtmlInputHidden
-        hdnRejected = __BuildControl__control145
-        __parser.AddParsedSubObject(hdnRejected)
+        Dim hdnExternalMedicine As System.Web.UI.HtmlControls.HtmlInputHidden
+        hdnExternalMedicine = __BuildControl__control145
+        __parser.AddParsedSubObject(hdnExternalMedicine)
         
         Dim ltrlSchHistoryResult As System.Web.UI.DataBoundLiteralControl
         ltrlSchHistoryResult = __BuildControl__control146
@@ -75,15 +75,15 @@ Partial Public Class ns_drugscheduling_aspx
         ltrlApproved = __BuildControl__control149
         __parser.AddParsedSubObject(ltrlApproved)
         
-        Dim hdnApproved1 As System.Web.UI.HtmlControls.HtmlInputHidden
-        hdnApproved1 = __BuildControl__control150
-        __parser.AddParsedSubObject(hdnApproved1)
+        Dim hdnApproved As System.Web.UI.HtmlControls.HtmlInputHidden
+        hdnApproved = __BuildControl__control150
+        __parser.AddParsedSubObject(hdnApproved)
         
         __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                "))
         
-        Dim hdnRejected1 As System.Web.UI.HtmlControls.HtmlInputHidden
-        hdnRejected1 = __BuildControl__control151
-        __parser.AddParsedSubObject(hdnRejected1)
+        Dim hdnRejected As System.Web.UI.HtmlControls.HtmlInputHidden
+        hdnRejected = __BuildControl__control151
+        __parser.AddParsedSubObject(hdnRejected)
         
         ' Closes the row opened at the top. Item output is bare table rows, so it only forms valid
         ' markup inside the table the other templates wrap around it.

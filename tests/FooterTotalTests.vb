@@ -18,6 +18,8 @@ Public Class FooterTotalTests
         Using driver As New ChromeDriver(ChromeDriverService.CreateDefaultService("/usr/bin", "chromedriver"), options)
             driver.Manage().Timeouts().ImplicitWait = TimeSpan.FromSeconds(10)
             Dim wait As New WebDriverWait(driver, TimeSpan.FromSeconds(10))
+            ' A partial postback replaces the elements a wait may have found a moment before.
+            wait.IgnoreExceptionTypes(GetType(StaleElementReferenceException))
             Dim footer = Function(Id As String) driver.FindElement(By.CssSelector("#tblDrugSchedule [id$='_" & Id & "']"))
             Dim pick = Sub(Id As String, Typed As String, Item As String)
                            footer(Id).SendKeys(Typed)

@@ -11,65 +11,54 @@ Partial Public Class ns_drugscheduling_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control71() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterItemCancel"
         ctrl.Value = "I"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control72() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterItemOrder"
         ctrl.Value = ""
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control73() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdnFootExternalMedicine"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control75() As HtmlInputText
-        Dim result As HtmlInputText
         Dim ctrl As New HtmlInputText()
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
         ctrl.ID = "txt_FooterGenericType"
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "Mandatory clsDictList jumpFocusToNext")
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 93%; padding-left: 1px;")
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "1")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control76() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterGenericCode"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control74() As HtmlTableCell
-        Dim result As HtmlTableCell
         Dim ctrl As New HtmlTableCell("td")
         ctrl.TemplateControl = Me
         ctrl.ID = "tdFooterGenericName"
@@ -83,46 +72,38 @@ Partial Public Class ns_drugscheduling_aspx
         hiddenInput = __BuildControl__control76()
         parser.AddParsedSubObject(hiddenInput)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    "))
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control78() As HtmlInputText
-        Dim result As HtmlInputText
         Dim ctrl As New HtmlInputText()
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
         ctrl.ID = "txt_FooterMedName"
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "Mandatory clsDictList jumpFocusToNext")
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 94%; padding-left: 1px;")
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "2")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control79() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterMedCode"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control80() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterCateg"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control77() As HtmlTableCell
-        Dim result As HtmlTableCell
         Dim ctrl As New HtmlTableCell("td")
         ctrl.TemplateControl = Me
         ctrl.ID = "tdFooterBrandName"
@@ -139,13 +120,11 @@ Partial Public Class ns_drugscheduling_aspx
         categoryInput = __BuildControl__control80()
         parser.AddParsedSubObject(categoryInput)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    "))
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control82() As HtmlInputText
-        Dim result As HtmlInputText
         Dim ctrl As New HtmlInputText()
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
         ctrl.ID = "txt_FooterStrength"
@@ -153,13 +132,11 @@ Partial Public Class ns_drugscheduling_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "jumpFocusToNext")
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 93%; padding-left: 1px; text-align: right")
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "3")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control81() As HtmlTableCell
-        Dim result As HtmlTableCell
         Dim ctrl As New HtmlTableCell("td")
         ctrl.TemplateControl = Me
         ctrl.ID = "tdFooterStrength"
@@ -169,13 +146,11 @@ Partial Public Class ns_drugscheduling_aspx
         textInput = __BuildControl__control82()
         parser.AddParsedSubObject(textInput)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    "))
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control84() As HtmlInputText
-        Dim result As HtmlInputText
         Dim ctrl As New HtmlInputText()
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
         ctrl.ID = "txt_FooterQty"
@@ -184,13 +159,11 @@ Partial Public Class ns_drugscheduling_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 85%; padding-left: 1px; text-align: right")
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "3")
         CType(ctrl, IAttributeAccessor).SetAttribute("onkeypress", "return numDotOnly(event);")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control83() As HtmlTableCell
-        Dim result As HtmlTableCell
         Dim ctrl As New HtmlTableCell("td")
         ctrl.TemplateControl = Me
         ctrl.ID = "tdFooterDosage"
@@ -200,36 +173,30 @@ Partial Public Class ns_drugscheduling_aspx
         textInput = __BuildControl__control84()
         parser.AddParsedSubObject(textInput)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    "))
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control86() As HtmlInputText
-        Dim result As HtmlInputText
         Dim ctrl As New HtmlInputText()
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
         ctrl.ID = "txt_FooterUom"
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "Mandatory clsDictList jumpFocusToNext")
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 85%; padding-left: 1px;")
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "4")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control87() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterUomCode"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control85() As HtmlTableCell
-        Dim result As HtmlTableCell
         Dim ctrl As New HtmlTableCell("td")
         ctrl.TemplateControl = Me
         ctrl.ID = "tdFooterUom"
@@ -243,13 +210,11 @@ Partial Public Class ns_drugscheduling_aspx
         hiddenInput = __BuildControl__control87()
         parser.AddParsedSubObject(hiddenInput)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    "))
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control88() As HtmlInputText
-        Dim result As HtmlInputText
         Dim ctrl As New HtmlInputText()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
@@ -257,57 +222,47 @@ Partial Public Class ns_drugscheduling_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "Mandatory clsDictList jumpFocusToNext")
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 90%; padding-top: -1px; margin-top: 1px")
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "4")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control89() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterDosageCode"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control90() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterDosageDSCode"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control91() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterDoseQty"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control92() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterDoseTime"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control93() As ImageButton
-        Dim result As ImageButton
         Dim ctrl As New ImageButton()
         ctrl.TemplateControl = Me
         ctrl.ApplyStyleSheetSkin(Me)
@@ -317,13 +272,11 @@ Partial Public Class ns_drugscheduling_aspx
         ctrl.CssClass = "NewButton"
         ctrl.ID = "ImageButton2"
         ctrl.ToolTip = "Frequency"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control94() As HtmlInputText
-        Dim result As HtmlInputText
         Dim ctrl As New HtmlInputText()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
@@ -331,24 +284,20 @@ Partial Public Class ns_drugscheduling_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "Mandatory clsDictList jumpFocusToNext")
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 92%; padding-left: 1px;")
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "4")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control95() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterRouteCode"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control96() As HtmlInputText
-        Dim result As HtmlInputText
         Dim ctrl As New HtmlInputText()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
@@ -356,13 +305,11 @@ Partial Public Class ns_drugscheduling_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "Mandatory jumpFocusToNext")
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 85%; padding-left: 1px;")
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "6")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control97() As HtmlTextArea
-        Dim result As HtmlTextArea
         Dim ctrl As New HtmlTextArea()
         ctrl.TemplateControl = Me
         ctrl.ID = "txtArea_FooterRemarks"
@@ -373,24 +320,20 @@ Partial Public Class ns_drugscheduling_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "7")
         Dim parser As IParserAccessor = ctrl
         parser.AddParsedSubObject(New LiteralControl(" "))
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control98() As HtmlInputHidden
-        Dim result As HtmlInputHidden
         Dim ctrl As New HtmlInputHidden()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
         ctrl.ID = "hdn_FooterRemarksCode"
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control100() As HtmlInputText
-        Dim result As HtmlInputText
         Dim ctrl As New HtmlInputText()
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
         ctrl.ID = "txt_FooterDay"
@@ -399,54 +342,44 @@ Partial Public Class ns_drugscheduling_aspx
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "8")
         ctrl.MaxLength = 3
         CType(ctrl, IAttributeAccessor).SetAttribute("onkeypress", "return numDotOnly(event);")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control102() As ListItem
-        Dim result As ListItem
         Dim item As New ListItem()
         item.Value = "H"
         item.Text = "Hours"
-        result = item
-        Return result
+        Return item
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control103() As ListItem
-        Dim result As ListItem
         Dim item As New ListItem()
         item.Selected = True
         item.Value = "D"
         item.Text = "Days"
-        result = item
-        Return result
+        Return item
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control104() As ListItem
-        Dim result As ListItem
         Dim item As New ListItem()
         item.Value = "W"
         item.Text = "Weeks"
-        result = item
-        Return result
+        Return item
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control105() As ListItem
-        Dim result As ListItem
         Dim item As New ListItem()
         item.Value = "M"
         item.Text = "Months"
-        result = item
-        Return result
+        Return item
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control101() As HtmlSelect
-        Dim result As HtmlSelect
         Dim ctrl As New HtmlSelect()
         ctrl.ID = "cmdPeriodType"
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 67%;")
@@ -460,13 +393,11 @@ Partial Public Class ns_drugscheduling_aspx
         parser.AddParsedSubObject(weeksItem)
         monthsItem = __BuildControl__control105()
         parser.AddParsedSubObject(monthsItem)
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control99() As HtmlTableCell
-        Dim result As HtmlTableCell
         Dim ctrl As New HtmlTableCell("td")
         ctrl.TemplateControl = Me
         ctrl.ID = "tdFooterPeriod"
@@ -480,13 +411,11 @@ Partial Public Class ns_drugscheduling_aspx
         periodSelect = __BuildControl__control101()
         parser.AddParsedSubObject(periodSelect)
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    "))
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control106() As HtmlInputText
-        Dim result As HtmlInputText
         Dim ctrl As New HtmlInputText()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
@@ -494,43 +423,35 @@ Partial Public Class ns_drugscheduling_aspx
         ctrl.Disabled = True
         CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 90%; padding-left: 1px;text-align:right;")
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "9")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control108() As ListItem
-        Dim result As ListItem
         Dim item As New ListItem()
         item.Value = "Continue"
         item.Text = "Continue"
-        result = item
-        Return result
+        Return item
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control109() As ListItem
-        Dim result As ListItem
         Dim item As New ListItem()
         item.Value = "Stop"
         item.Text = "Stop"
-        result = item
-        Return result
+        Return item
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control110() As ListItem
-        Dim result As ListItem
         Dim item As New ListItem()
         item.Value = "Stop After Course"
         item.Text = "Stop After Course"
-        result = item
-        Return result
+        Return item
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control107() As HtmlSelect
-        Dim result As HtmlSelect
         Dim ctrl As New HtmlSelect()
         ctrl.TemplateControl = Me
         ctrl.ID = "sel_FooterStatus"
@@ -545,13 +466,11 @@ Partial Public Class ns_drugscheduling_aspx
         parser.AddParsedSubObject(stopItem)
         stopAfterCourseItem = __BuildControl__control110()
         parser.AddParsedSubObject(stopAfterCourseItem)
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control111() As HtmlInputCheckBox
-        Dim result As HtmlInputCheckBox
         Dim ctrl As New HtmlInputCheckBox()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "checkbox")
@@ -560,21 +479,18 @@ Partial Public Class ns_drugscheduling_aspx
         ctrl.Checked = True
         ctrl.Disabled = True
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "11")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control112() As HtmlInputCheckBox
-        Dim result As HtmlInputCheckBox
         Dim ctrl As New HtmlInputCheckBox()
         ctrl.TemplateControl = Me
         CType(ctrl, IAttributeAccessor).SetAttribute("type", "checkbox")
         ctrl.ID = "chk_FooterExtrMed"
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "jumpFocusToNext")
         CType(ctrl, IAttributeAccessor).SetAttribute("tabindex", "12")
-        result = ctrl
-        Return result
+        Return ctrl
     End Function
 
 End Class

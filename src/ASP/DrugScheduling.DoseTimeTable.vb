@@ -32,7 +32,7 @@ Partial Public Class ns_drugscheduling_aspx
         ctrl.CssClass = "NewButton"
         ctrl.ID = "ExtrFoodBtnAdd"
         ctrl.ToolTip = "Add Item"
-        ctrl.TabIndex = CType(15, Short)
+        ctrl.TabIndex = 15S
         Return ctrl
     End Function
 
@@ -47,7 +47,7 @@ Partial Public Class ns_drugscheduling_aspx
         ctrl.CssClass = "NewButton"
         ctrl.ID = "ExtrFoodBtnClear"
         ctrl.ToolTip = "Clear"
-        ctrl.TabIndex = CType(16, Short)
+        ctrl.TabIndex = 16S
         Return ctrl
     End Function
 
@@ -303,7 +303,7 @@ Partial Public Class ns_drugscheduling_aspx
         ctrl.CssClass = "NewButton listingBtn"
         ctrl.ID = "ImagebtnAdd"
         ctrl.ToolTip = "Add Item"
-        ctrl.TabIndex = CType(15, Short)
+        ctrl.TabIndex = 15S
         Return ctrl
     End Function
 

@@ -14,41 +14,41 @@ Partial Public Class ns_drugscheduling_aspx
     ''' </summary>
     <DebuggerNonUserCode()> _
     Private Sub __BuildControl__control139(ByVal __ctrl As Control)
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
         ' Opens the row and its first cell. The closing tags are added at the end of this method,
         ' so every control added in between lands inside this row.
-        __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <tr>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        <td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                            "))
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    <tr>" & vbCrLf & "                                        <td>" & vbCrLf & "                                            "))
         
         Dim hdnRowNumber As System.Web.UI.HtmlControls.HtmlInputHidden
         hdnRowNumber = __BuildControl__control140
         __parser.AddParsedSubObject(hdnRowNumber)
         
-        __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                            "))
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            "))
         
         Dim hdnDBSlno As System.Web.UI.HtmlControls.HtmlInputHidden
         hdnDBSlno = __BuildControl__control141
         __parser.AddParsedSubObject(hdnDBSlno)
         
-        __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                            "))
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            "))
         
         Dim hdnMedCode As System.Web.UI.HtmlControls.HtmlInputHidden
         hdnMedCode = __BuildControl__control142
         __parser.AddParsedSubObject(hdnMedCode)
         
-        __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                            "))
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            "))
         
         Dim hdnMedDesc As System.Web.UI.HtmlControls.HtmlInputHidden
         hdnMedDesc = __BuildControl__control143
         __parser.AddParsedSubObject(hdnMedDesc)
         
-        __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                            "))
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            "))
         
         Dim hdnScheduleDate As System.Web.UI.HtmlControls.HtmlInputHidden
         hdnScheduleDate = __BuildControl__control144
         __parser.AddParsedSubObject(hdnScheduleDate)
         
-        __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                            "))
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            "))
         
         Dim hdnExternalMedicine As System.Web.UI.HtmlControls.HtmlInputHidden
         hdnExternalMedicine = __BuildControl__control145
@@ -64,8 +64,8 @@ Partial Public Class ns_drugscheduling_aspx
         
         ' Closes the first cell and opens the second. The stop button and approval markers added
         ' next all render inside this cell.
-        __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        <td style=""padding-left: 2px; width: " & _
-                "1px;text-align: center;"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                            "))
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""padding-left: 2px; width: " & _
+                "1px;text-align: center;"">" & vbCrLf & "                                            "))
         
         Dim ExtrFoodBtnCancel As System.Web.UI.WebControls.ImageButton
         ExtrFoodBtnCancel = __BuildControl__control148
@@ -79,7 +79,7 @@ Partial Public Class ns_drugscheduling_aspx
         hdnApproved = __BuildControl__control150
         __parser.AddParsedSubObject(hdnApproved)
         
-        __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                "))
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                "))
         
         Dim hdnRejected As System.Web.UI.HtmlControls.HtmlInputHidden
         hdnRejected = __BuildControl__control151
@@ -87,23 +87,23 @@ Partial Public Class ns_drugscheduling_aspx
         
         ' Closes the row opened at the top. Item output is bare table rows, so it only forms valid
         ' markup inside the table the other templates wrap around it.
-        __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </tr>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                "))
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                        </td>" & vbCrLf & "                                    </tr>" & vbCrLf & "                                "))
         
     End Sub
     
     <DebuggerNonUserCode()> _
     Private Sub __BuildControl__control152(ByVal __ctrl As Control)
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
         ' Footer emits only the closing table tag, so the opening tag must come before the first
         ' item row.
-        __parser.AddParsedSubObject(New LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </table>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                "))
+        __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    </table>" & vbCrLf & "                                "))
         
     End Sub
     
     <DebuggerNonUserCode()> _
     Private Sub __BuildControl__control153(ByVal __ctrl As Control)
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
         __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(6897, 2237, True))
         
@@ -292,9 +292,9 @@ Partial Public Class ns_drugscheduling_aspx
         ' 1, static 2. That gives newline-and-indent text around each of the two icon slots.
         Dim __ctrl As New System.Web.UI.DataBoundLiteralControl(3, 2)
         __ctrl.TemplateControl = Me
-        __ctrl.SetStaticString(0, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                ")
-        __ctrl.SetStaticString(1, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                               ")
-        __ctrl.SetStaticString(2, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                                ")
+        __ctrl.SetStaticString(0, vbCrLf & "                                                ")
+        __ctrl.SetStaticString(1, vbCrLf & "                                               ")
+        __ctrl.SetStaticString(2, vbCrLf & "                                                ")
         AddHandler __ctrl.DataBinding, New System.EventHandler(AddressOf Me.__DataBind__control149)
         Return __ctrl
     End Function
@@ -381,7 +381,7 @@ Partial Public Class ns_drugscheduling_aspx
     ''' </summary>
     <DebuggerNonUserCode()> _
     Private Sub __BuildControl__control154(ByVal __ctrl As Control)
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
         __parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    <tr>" & vbCrLf & "                                        <td style=""text-align: left;"">"))
         __parser.AddParsedSubObject(__BuildControl__control155)

@@ -58,17 +58,17 @@ Partial Public Class ns_drugscheduling_aspx
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Sub __BuildControl__control126(ByVal __ctrl As System.Web.UI.Control)
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
-        __parser.AddParsedSubObject(CType(__BuildControl__control127(), System.Web.UI.Control))
-        __parser.AddParsedSubObject(CType(__BuildControl__control128(), System.Web.UI.Control))
-        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                                "))
-        __parser.AddParsedSubObject(CType(__BuildControl__control129(), System.Web.UI.Control))
-        __parser.AddParsedSubObject(CType(__BuildControl__control130(), System.Web.UI.Control))
-        __parser.AddParsedSubObject(CType(__BuildControl__control131(), System.Web.UI.Control))
-        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                            <td class=''>" & ChrW(13) & ChrW(10) & "                                                "))
-        __parser.AddParsedSubObject(CType(__BuildControl__control132(), System.Web.UI.Control))
-        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                        </tr>" & ChrW(13) & ChrW(10) & "                                    "))
+        __parser.AddParsedSubObject(__BuildControl__control127())
+        __parser.AddParsedSubObject(__BuildControl__control128())
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                                "))
+        __parser.AddParsedSubObject(__BuildControl__control129())
+        __parser.AddParsedSubObject(__BuildControl__control130())
+        __parser.AddParsedSubObject(__BuildControl__control131())
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                            </td>" & vbCrLf & "                                            <td class=''>" & vbCrLf & "                                                "))
+        __parser.AddParsedSubObject(__BuildControl__control132())
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                            </td>" & vbCrLf & "                                        </tr>" & vbCrLf & "                                    "))
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -124,17 +124,17 @@ Partial Public Class ns_drugscheduling_aspx
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Sub __BuildControl__control133(ByVal __ctrl As System.Web.UI.Control)
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
-        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                        <tr>" & ChrW(13) & ChrW(10) & "                                            <td>" & ChrW(13) & ChrW(10) & "                                                "))
-        __parser.AddParsedSubObject(CType(__BuildControl__control134(), System.Web.UI.Control))
-        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                            <td>" & ChrW(13) & ChrW(10) & "                                                "))
-        __parser.AddParsedSubObject(CType(__BuildControl__control135(), System.Web.UI.Control))
-        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                            <td class='' style=""width: 10px"">" & ChrW(13) & ChrW(10) & "                                                "))
-        __parser.AddParsedSubObject(CType(__BuildControl__control136(), System.Web.UI.Control))
-        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                            <td class='' style=""width: 10px"">" & ChrW(13) & ChrW(10) & "                                                "))
-        __parser.AddParsedSubObject(CType(__BuildControl__control137(), System.Web.UI.Control))
-        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(ChrW(13) & ChrW(10) & "                                            </td>" & ChrW(13) & ChrW(10) & "                                        </tr>" & ChrW(13) & ChrW(10) & "                                        </table>" & ChrW(13) & ChrW(10) & "                                    "))
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        <tr>" & vbCrLf & "                                            <td>" & vbCrLf & "                                                "))
+        __parser.AddParsedSubObject(__BuildControl__control134())
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                            </td>" & vbCrLf & "                                            <td>" & vbCrLf & "                                                "))
+        __parser.AddParsedSubObject(__BuildControl__control135())
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                            </td>" & vbCrLf & "                                            <td class='' style=""width: 10px"">" & vbCrLf & "                                                "))
+        __parser.AddParsedSubObject(__BuildControl__control136())
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                            </td>" & vbCrLf & "                                            <td class='' style=""width: 10px"">" & vbCrLf & "                                                "))
+        __parser.AddParsedSubObject(__BuildControl__control137())
+        __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                            </td>" & vbCrLf & "                                        </tr>" & vbCrLf & "                                        </table>" & vbCrLf & "                                    "))
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -151,9 +151,9 @@ Partial Public Class ns_drugscheduling_aspx
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Sub __BuildControl__control138(ByVal __ctrl As System.Web.UI.Control)
-        Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
+        Dim __parser As System.Web.UI.IParserAccessor = __ctrl
 
-        __parser.AddParsedSubObject(CType(Me.CreateResourceBasedLiteralControl(4636, 2261, True), System.Web.UI.Control))
+        __parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(4636, 2261, True))
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -262,22 +262,22 @@ Partial Public Class ns_drugscheduling_aspx
     Private Function __BuildControl__control146() As System.Web.UI.DataBoundLiteralControl
         Dim __ctrl As System.Web.UI.DataBoundLiteralControl = New System.Web.UI.DataBoundLiteralControl(16, 15)
         __ctrl.TemplateControl = Me
-        __ctrl.SetStaticString(0, ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(1, "</div>" & ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td class=""DescColoum"" style=""text-align: left; word-wrap: break-word;white-space:normal;"">" & ChrW(13) & ChrW(10) & "                                            <div>" & ChrW(13) & ChrW(10) & "                                                ")
-        __ctrl.SetStaticString(2, ChrW(13) & ChrW(10) & "                                            </div>" & ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td class=""DescColoum"" style=""text-align: left;  word-wrap: break-word;white-space:normal;"">" & ChrW(13) & ChrW(10) & "                                            <div>" & ChrW(13) & ChrW(10) & "                                                ")
-        __ctrl.SetStaticString(3, ChrW(13) & ChrW(10) & "                                            </div>" & ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;"">" & ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(4, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;white-space:normal;"">" & ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(5, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;white-space:normal;"">" & ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(6, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;"">" & ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(7, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;"">" & ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(8, ChrW(13) & ChrW(10) & "                                             ")
-        __ctrl.SetStaticString(9, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: right;"">" & ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(10, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: right;"">" & ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(11, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: left;padding-left:1%;"">" & ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(12, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                         <td style=""text-align: left;display:none"">" & ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(13, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: right; "">" & ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(14, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style=""text-align: right;"">" & ChrW(13) & ChrW(10) & "                                            ")
-        __ctrl.SetStaticString(15, ChrW(13) & ChrW(10) & "                                        </td>" & ChrW(13) & ChrW(10) & "                                        <td style="""">" & ChrW(13) & ChrW(10) & "                                            ")
+        __ctrl.SetStaticString(0, vbCrLf & "                                            ")
+        __ctrl.SetStaticString(1, "</div>" & vbCrLf & "                                        </td>" & vbCrLf & "                                        <td class=""DescColoum"" style=""text-align: left; word-wrap: break-word;white-space:normal;"">" & vbCrLf & "                                            <div>" & vbCrLf & "                                                ")
+        __ctrl.SetStaticString(2, vbCrLf & "                                            </div>" & vbCrLf & "                                        </td>" & vbCrLf & "                                        <td class=""DescColoum"" style=""text-align: left;  word-wrap: break-word;white-space:normal;"">" & vbCrLf & "                                            <div>" & vbCrLf & "                                                ")
+        __ctrl.SetStaticString(3, vbCrLf & "                                            </div>" & vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: left;"">" & vbCrLf & "                                            ")
+        __ctrl.SetStaticString(4, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: left;white-space:normal;"">" & vbCrLf & "                                            ")
+        __ctrl.SetStaticString(5, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: left;white-space:normal;"">" & vbCrLf & "                                            ")
+        __ctrl.SetStaticString(6, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: left;"">" & vbCrLf & "                                            ")
+        __ctrl.SetStaticString(7, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: left;"">" & vbCrLf & "                                            ")
+        __ctrl.SetStaticString(8, vbCrLf & "                                             ")
+        __ctrl.SetStaticString(9, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: right;"">" & vbCrLf & "                                            ")
+        __ctrl.SetStaticString(10, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: right;"">" & vbCrLf & "                                            ")
+        __ctrl.SetStaticString(11, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: left;padding-left:1%;"">" & vbCrLf & "                                            ")
+        __ctrl.SetStaticString(12, vbCrLf & "                                        </td>" & vbCrLf & "                                         <td style=""text-align: left;display:none"">" & vbCrLf & "                                            ")
+        __ctrl.SetStaticString(13, vbCrLf & "                                        </td>" & vbCrLf & vbCrLf & "                                        <td style=""text-align: right; "">" & vbCrLf & "                                            ")
+        __ctrl.SetStaticString(14, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style=""text-align: right;"">" & vbCrLf & "                                            ")
+        __ctrl.SetStaticString(15, vbCrLf & "                                        </td>" & vbCrLf & "                                        <td style="""">" & vbCrLf & "                                            ")
         AddHandler __ctrl.DataBinding, AddressOf Me.__DataBind__control146
         Return __ctrl
     End Function

@@ -17,7 +17,7 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.ID = "tdStrength"
 
-            parser = CType(ctrl, System.Web.UI.IParserAccessor)
+            parser = ctrl
 
             parser.AddParsedSubObject(__BuildControl__control56())
 
@@ -33,8 +33,8 @@ Namespace ASP
             ' indices used in SetStaticString and SetDataBoundString must stay within these
             ' counts.
             ctrl = New System.Web.UI.DataBoundLiteralControl(2, 1)
-            ctrl.SetStaticString(0, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
-            ctrl.SetStaticString(1, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    ")
+            ctrl.SetStaticString(0, vbCrLf & "                                        ")
+            ctrl.SetStaticString(1, vbCrLf & "                                    ")
             AddHandler ctrl.DataBinding, New System.EventHandler(AddressOf Me.__DataBind__control58)
 
             Return ctrl
@@ -73,7 +73,7 @@ Namespace ASP
             CType(ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "text-align: right; padding-right: 50px")
             ctrl.ID = "tdDosage"
 
-            parser = CType(ctrl, System.Web.UI.IParserAccessor)
+            parser = ctrl
 
             parser.AddParsedSubObject(__BuildControl__control58())
 
@@ -86,8 +86,8 @@ Namespace ASP
             Dim ctrl As System.Web.UI.DataBoundLiteralControl
 
             ctrl = New System.Web.UI.DataBoundLiteralControl(2, 1)
-            ctrl.SetStaticString(0, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
-            ctrl.SetStaticString(1, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    ")
+            ctrl.SetStaticString(0, vbCrLf & "                                        ")
+            ctrl.SetStaticString(1, vbCrLf & "                                    ")
             AddHandler ctrl.DataBinding, New System.EventHandler(AddressOf Me.__DataBind__control60)
 
             Return ctrl
@@ -117,7 +117,7 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.ID = "tdUom"
 
-            parser = CType(ctrl, System.Web.UI.IParserAccessor)
+            parser = ctrl
 
             parser.AddParsedSubObject(__BuildControl__control60())
 
@@ -135,13 +135,13 @@ Namespace ASP
             ' matching static string.
             ctrl = New System.Web.UI.DataBoundLiteralControl(5, 4)
             ctrl.TemplateControl = Me
-            ctrl.SetStaticString(0, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td style=""text-align: left; padding-right: 50px;"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
+            ctrl.SetStaticString(0, vbCrLf & "                                    <td style=""text-align: left; padding-right: 50px;"">" & vbCrLf & "                                        ")
             ' Route and remarks cells allow word breaks, so long unbroken text wraps inside the
             ' cell instead of widening the table.
-            ctrl.SetStaticString(1, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td style=""white-space: normal;word-break: break-word;"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
-            ctrl.SetStaticString(2, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
-            ctrl.SetStaticString(3, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td style=""white-space: normal;word-break: break-word;"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
-            ctrl.SetStaticString(4, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    ")
+            ctrl.SetStaticString(1, vbCrLf & "                                    </td>" & vbCrLf & "                                    <td style=""white-space: normal;word-break: break-word;"">" & vbCrLf & "                                        ")
+            ctrl.SetStaticString(2, vbCrLf & "                                    </td>" & vbCrLf & "                                    <td>" & vbCrLf & "                                        ")
+            ctrl.SetStaticString(3, vbCrLf & "                                    </td>" & vbCrLf & "                                    <td style=""white-space: normal;word-break: break-word;"">" & vbCrLf & "                                        ")
+            ctrl.SetStaticString(4, vbCrLf & "                                    </td>" & vbCrLf & "                                    ")
             AddHandler ctrl.DataBinding, New System.EventHandler(AddressOf Me.__DataBind__control61)
 
             Return ctrl
@@ -172,9 +172,9 @@ Namespace ASP
             Dim ctrl As System.Web.UI.DataBoundLiteralControl
 
             ctrl = New System.Web.UI.DataBoundLiteralControl(3, 2)
-            ctrl.SetStaticString(0, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
-            ctrl.SetStaticString(1, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
-            ctrl.SetStaticString(2, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    ")
+            ctrl.SetStaticString(0, vbCrLf & "                                        ")
+            ctrl.SetStaticString(1, vbCrLf & "                                        ")
+            ctrl.SetStaticString(2, vbCrLf & "                                    ")
             AddHandler ctrl.DataBinding, New System.EventHandler(AddressOf Me.__DataBind__control63)
 
             Return ctrl
@@ -208,7 +208,7 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.ID = "tdPeriod"
 
-            parser = CType(ctrl, System.Web.UI.IParserAccessor)
+            parser = ctrl
 
             parser.AddParsedSubObject(__BuildControl__control63())
 
@@ -225,14 +225,14 @@ Namespace ASP
             ' edit button renders inside that cell.
             ctrl = New System.Web.UI.DataBoundLiteralControl(6, 5)
             ctrl.TemplateControl = Me
-            ctrl.SetStaticString(0, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td style=""text-align: left; padding-right: 5px"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
-            ctrl.SetStaticString(1, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td class=""EMPPageTable"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
+            ctrl.SetStaticString(0, vbCrLf & "                                    <td style=""text-align: left; padding-right: 5px"">" & vbCrLf & "                                        ")
+            ctrl.SetStaticString(1, vbCrLf & "                                    </td>" & vbCrLf & "                                    <td class=""EMPPageTable"">" & vbCrLf & "                                        ")
             ' The marked flag is written into a cell with display:none. It is present in the page
             ' markup but never visible, and it still counts as a column of the row.
-            ctrl.SetStaticString(2, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td style=""display: none"" >" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
-            ctrl.SetStaticString(3, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td style=""text-align: center;"" class=""tdBD"">" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
-            ctrl.SetStaticString(4, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
-            ctrl.SetStaticString(5, "" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td class=''>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        ")
+            ctrl.SetStaticString(2, vbCrLf & "                                    </td>" & vbCrLf & "                                    <td style=""display: none"" >" & vbCrLf & "                                        ")
+            ctrl.SetStaticString(3, vbCrLf & "                                    </td>" & vbCrLf & "                                    <td style=""text-align: center;"" class=""tdBD"">" & vbCrLf & "                                        ")
+            ctrl.SetStaticString(4, vbCrLf & "                                    </td>" & vbCrLf & "                                    <td>" & vbCrLf & "                                        ")
+            ctrl.SetStaticString(5, vbCrLf & "                                    </td>" & vbCrLf & "                                    <td class=''>" & vbCrLf & "                                        ")
             AddHandler ctrl.DataBinding, New System.EventHandler(AddressOf Me.__DataBind__control64)
 
             Return ctrl
@@ -358,129 +358,129 @@ Namespace ASP
 
             Dim parser As System.Web.UI.IParserAccessor
 
-            parser = CType(__ctrl, System.Web.UI.IParserAccessor)
+            parser = __ctrl
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                <tr>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                <tr>" & vbCrLf & "                                    <td>" & vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control19())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control20())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control21())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control22())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control23())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control24())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control25())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control26())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control27())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control28())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control29())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control30())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control31())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control32())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control33())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control34())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control35())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control36())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control37())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control38())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control39())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control40())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control41())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control42())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control43())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control44())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control45())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control46())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control47())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control48())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control49())
 
@@ -488,19 +488,19 @@ Namespace ASP
 
             parser.AddParsedSubObject(__BuildControl__control51())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                    "))
 
             parser.AddParsedSubObject(__BuildControl__control53())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                    "))
 
             parser.AddParsedSubObject(__BuildControl__control55())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                    "))
 
             parser.AddParsedSubObject(__BuildControl__control57())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                    "))
 
             parser.AddParsedSubObject(__BuildControl__control59())
 
@@ -517,11 +517,11 @@ Namespace ASP
 
             ' Closes the cell that holds the edit button and opens the delete button's cell. That
             ' cell is closed together with the row in the final literal.
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    <td class=''>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                        "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                    </td>" & vbCrLf & "                                    <td class=''>" & vbCrLf & "                                        "))
 
             parser.AddParsedSubObject(__BuildControl__control66())
 
-            parser.AddParsedSubObject(New System.Web.UI.LiteralControl("" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                    </td>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                                </tr>" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                            "))
+            parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "                                    </td>" & vbCrLf & "                                </tr>" & vbCrLf & "                            "))
 
         End Sub
 

@@ -317,7 +317,7 @@ Partial Public Class ns_drugscheduling_aspx
         cell.ID = "tdGenericName"
         CType(cell, System.Web.UI.IAttributeAccessor).SetAttribute("style", "white-space: normal;word-break: break-word;")
         Dim literal As System.Web.UI.DataBoundLiteralControl = Me.__BuildControl__control52()
-        Dim parser As System.Web.UI.IParserAccessor = CType(cell, System.Web.UI.IParserAccessor)
+        Dim parser As System.Web.UI.IParserAccessor = cell
         parser.AddParsedSubObject(literal)
         Return cell
     End Function
@@ -345,7 +345,7 @@ Partial Public Class ns_drugscheduling_aspx
         cell.ID = "tdBrandName"
         CType(cell, System.Web.UI.IAttributeAccessor).SetAttribute("style", "white-space: normal;word-break: break-word;")
         Dim literal As System.Web.UI.DataBoundLiteralControl = Me.__BuildControl__control54()
-        Dim parser As System.Web.UI.IParserAccessor = CType(cell, System.Web.UI.IParserAccessor)
+        Dim parser As System.Web.UI.IParserAccessor = cell
         parser.AddParsedSubObject(literal)
         Return cell
     End Function

@@ -3,7 +3,6 @@ Imports System.Web.UI.WebControls
 Imports System.Web
 Imports Cylaza.Sysatro.CAS.Core
 Imports Cylaza.Sysatro.CAS.Domain
-Imports System.Web.Script.Serialization
 Imports System.Globalization
 
 Public Class NS_DrugScheduling
@@ -77,37 +76,37 @@ Public Class NS_DrugScheduling
             Dim objGenFunc As New GenFunction()
             divLbl_AdmitDate.InnerText = objGenFunc.GetDateString(objInPatientDtlDtbl.Rows(0).Item("AdmitDate"), "dd/MM/yyyy hh:mm:ss tt")
 
-            Dim Strage As String = "<span>"
-            Strage = Strage & HttpUtility.HtmlEncode(objInPatientDtlDtbl.Rows(0).Item("Gender") + "/ ")
+            Dim strAge As String = "<span>"
+            strAge = strAge & HttpUtility.HtmlEncode(objInPatientDtlDtbl.Rows(0).Item("Gender") + "/ ")
 
             If Not IsDBNull(objInPatientDtlDtbl.Rows(0).Item("YearAge")) AndAlso objInPatientDtlDtbl.Rows(0).Item("YearAge") > 0 Then
-                If Strage <> "" Then
-                    Strage = Strage + ""
+                If strAge <> "" Then
+                    strAge = strAge + ""
                 End If
-                Strage = Strage + objInPatientDtlDtbl.Rows(0).Item("YearAge").ToString + "Y "
+                strAge = strAge + objInPatientDtlDtbl.Rows(0).Item("YearAge").ToString + "Y "
             End If
             If Not IsDBNull(objInPatientDtlDtbl.Rows(0).Item("MonthAge")) AndAlso objInPatientDtlDtbl.Rows(0).Item("MonthAge") > 0 Then
-                If Strage <> "" Then
-                    Strage = Strage + ""
+                If strAge <> "" Then
+                    strAge = strAge + ""
                 End If
-                Strage = Strage + objInPatientDtlDtbl.Rows(0).Item("MonthAge").ToString + "M "
+                strAge = strAge + objInPatientDtlDtbl.Rows(0).Item("MonthAge").ToString + "M "
             End If
 
             If Not IsDBNull(objInPatientDtlDtbl.Rows(0).Item("DayAge")) AndAlso objInPatientDtlDtbl.Rows(0).Item("DayAge") > 0 Then
-                If Strage <> "" Then
-                    Strage = Strage + ""
+                If strAge <> "" Then
+                    strAge = strAge + ""
                 End If
-                Strage = Strage + objInPatientDtlDtbl.Rows(0).Item("DayAge").ToString + "D"
+                strAge = strAge + objInPatientDtlDtbl.Rows(0).Item("DayAge").ToString + "D"
             End If
 
-            Strage = Strage + "</span>"
+            strAge = strAge + "</span>"
 
             If Not IsDBNull(objInPatientDtlDtbl.Rows(0).Item("PatientName")) Then
-                divLbl_PatientName.InnerHtml = HttpUtility.HtmlEncode(objInPatientDtlDtbl.Rows(0).Item("PatientName") & ", ") & Strage
+                divLbl_PatientName.InnerHtml = HttpUtility.HtmlEncode(objInPatientDtlDtbl.Rows(0).Item("PatientName") & ", ") & strAge
             Else
                 divLbl_PatientName.InnerHtml = ""
             End If
-            divLbl_PatientName.InnerHtml = HttpUtility.HtmlEncode(objInPatientDtlDtbl.Rows(0).Item("PatientName") & ",    ") & Strage
+            divLbl_PatientName.InnerHtml = HttpUtility.HtmlEncode(objInPatientDtlDtbl.Rows(0).Item("PatientName") & ",    ") & strAge
 
             divLbl_NursingStation.InnerText = objInPatientDtlDtbl.Rows(0).Item("NursingStation")
             divLbl_RoomType.InnerText = objInPatientDtlDtbl.Rows(0).Item("RoomType")
@@ -272,7 +271,6 @@ Public Class NS_DrugScheduling
 
     Public Sub ScheduleTableRepeaterInitialize()
         Dim TblDrugSchedule As New DataTable
-        Dim genF As New GenFunction
 
         TblDrugSchedule.Columns.Add("Slno")
         TblDrugSchedule.Columns.Add("ItemSlno")
@@ -316,7 +314,7 @@ Public Class NS_DrugScheduling
     End Sub
 
 
-    Public Sub TodaysScheduleRepeaterInitilaize()
+    Public Sub TodaysScheduleRepeaterInitialize()
         Dim objDrugsBLL As New DrugBLL
         Dim tblmedDrug As New DataTable
         Dim objDr As DataTableReader = objDrugsBLL.GetDrugScheduledToday(Request.QueryString("IpNo").ToString).CreateDataReader
@@ -391,7 +389,7 @@ Public Class NS_DrugScheduling
         ScheduleTableRepeaterInitialize()
         HistoryRepeaterInitialize()
         TimeTableRepeaterInitialize()
-        TodaysScheduleRepeaterInitilaize()
+        TodaysScheduleRepeaterInitialize()
         InsulineDropTimeTableRepeaterInitialize()
         genFun.RunScript(Me, "SetTimePickerTimeTable();", False)
 
@@ -410,8 +408,6 @@ Public Class NS_DrugScheduling
     Public Function validateDataPage() As Boolean
         Dim genFn As New GenFunction()
         Try
-            Dim strIpNo As String = Request.QueryString("IpNo")
-            Dim objDrugBLL As New DrugBLL
             If Rptr_DrugSchedule.Items.Count = 0 Then
                 genFn.RunScript(Me, "ShowError('Warning','Invalid Action Performed [Schedule List is Empty]')", False)
                 Return False
@@ -480,18 +476,17 @@ Public Class NS_DrugScheduling
                     Dim DosageTimeSplit() As String
                     If Not String.IsNullOrEmpty(DirectCast(.FindControl("hdnDosageTime"), HtmlControls.HtmlInputHidden).Value) Then
                         DosageTimeSplit = DirectCast(.FindControl("hdnDosageTime"), HtmlControls.HtmlInputHidden).Value.Split(","c)
-                        Dim index2 As Integer
+                        Dim timeIndex As Integer
                         Dim dtScheduleTime As Date
 
-                        For index2 = 0 To DosageTimeSplit.Count - 1
-                            genFn.ConvertToDate(DosageTimeSplit.ElementAt(index2), dtScheduleTime, "dd/MM/yyyy hh:mm tt")
+                        For timeIndex = 0 To DosageTimeSplit.Count - 1
+                            genFn.ConvertToDate(DosageTimeSplit.ElementAt(timeIndex), dtScheduleTime, "dd/MM/yyyy hh:mm tt")
                             DrugSchedule.FreqTime.Add(dtScheduleTime)
                         Next
                     End If
                     DrugSchedule.DoseQty = DirectCast(.FindControl("hdnDosageQty"), HtmlControls.HtmlInputHidden).Value
                     DrugSchedule.RouteCode = DirectCast(.FindControl("hdnRouteCode"), HtmlControls.HtmlInputHidden).Value
-                    Dim tf As String = DirectCast(.FindControl("hdnTime"), HtmlControls.HtmlInputHidden).Value
-                    genFn.ConvertToDate(tf, DrugSchedule.ScheduleTime, "dd/MM/yyyy hh:mm tt")
+                    genFn.ConvertToDate(DirectCast(.FindControl("hdnTime"), HtmlControls.HtmlInputHidden).Value, DrugSchedule.ScheduleTime, "dd/MM/yyyy hh:mm tt")
                     DrugSchedule.Remarks = DirectCast(.FindControl("hdnRemark"), HtmlControls.HtmlInputHidden).Value
                     DrugSchedule.RemarksCode = DirectCast(.FindControl("hdnRemarkCode"), HtmlControls.HtmlInputHidden).Value
                     If DirectCast(.FindControl("hdnQty"), HtmlControls.HtmlInputHidden).Value = "" Then
@@ -606,7 +601,7 @@ Public Class NS_DrugScheduling
             res = objDrugBLL.StopDrugPrescription(Request.QueryString("IpNo").ToString(), hdn_IT_CODE.Value, hdn_PDC_SLNO.Value, hdn_PDD_DATE.Value, hdn_ExtMedicine.Value, hdnDisconReason.Value.Replace("'", ""))
             If res Then
                 genFun.RunScript(Me, "ShowError('Info','Medication Stopped')", False)
-                TodaysScheduleRepeaterInitilaize()
+                TodaysScheduleRepeaterInitialize()
                 HistoryRepeaterInitialize()
             Else
                 genFun.RunScript(Me, "ShowError('Warning','Error While Process Stop Medication')", False)
@@ -622,10 +617,10 @@ Public Class NS_DrugScheduling
     Public Sub DeleteMedication()
         Dim objDrugBLL As New DrugBLL
         Dim genFun As New GenFunction
-        Dim params As Boolean = objDrugBLL.DeleteDrugPrescription(Request.QueryString("IpNo"), hdn_IT_CODE.Value, hdn_PDC_SLNO.Value, Date.Now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), hdn_ExtMedicine.Value)
-        If params Then
+        Dim deleted As Boolean = objDrugBLL.DeleteDrugPrescription(Request.QueryString("IpNo"), hdn_IT_CODE.Value, hdn_PDC_SLNO.Value, Date.Now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), hdn_ExtMedicine.Value)
+        If deleted Then
             genFun.RunScript(Me, "ShowError('Info','Schedule Deleted')", False)
-            TodaysScheduleRepeaterInitilaize()
+            TodaysScheduleRepeaterInitialize()
             HistoryRepeaterInitialize()
 
         Else
@@ -679,7 +674,6 @@ Public Class NS_DrugScheduling
         Dim tblInsulineDropFreqTime As New DataTable
         Dim slno As Integer
         Dim l_row As DataRow
-        Dim genFn As New GenFunction()
 
         tblInsulineDropFreqTime.Columns.Add("ItemSlno")
         tblInsulineDropFreqTime.Columns.Add("ItemTime")
@@ -693,13 +687,9 @@ Public Class NS_DrugScheduling
             Next
 
         End With
-        Dim serializer As New JavaScriptSerializer()
-        Dim datalist As New ArrayList
         Dim datetimeString As String = ""
         With Rptr_TimeTable
             For slno = 0 To tblInsulineDropFreqTime.Rows.Count - 1
-
-                datalist.Add(tblInsulineDropFreqTime.Rows(slno)("ItemTime"))
                 If datetimeString <> "" Then
                     datetimeString = datetimeString & ","
                 End If
@@ -707,8 +697,6 @@ Public Class NS_DrugScheduling
             Next
 
         End With
-        Dim jsonString As String = serializer.Serialize(datalist)
-
         Dim BSctrl As Control = Rptr_DrugSchedule.Controls(Rptr_DrugSchedule.Controls.Count - 1).Controls(0)
         DirectCast(BSctrl.FindControl("hdn_FooterDoseTime"), HtmlControls.HtmlInputHidden).Value = datetimeString
         DirectCast(BSctrl.FindControl("txt_FooterDosage"), HtmlControls.HtmlInputText).Value = txtinsulDropDosage.Value
@@ -743,13 +731,12 @@ Public Class NS_DrugScheduling
     End Sub
     Protected Sub Rptr_DrugSchedule_ItemCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.RepeaterCommandEventArgs) Handles Rptr_DrugSchedule.ItemCommand
         Dim i As Integer
-        Dim FutertotalRecords As Integer
+        Dim lastItemSlno As Integer
         Dim TblDrugLoc As New DataTable
         Dim DrugDataRow As DataRow
         Dim genFN As New GenFunction()
-        Dim fDate As New GenFunction()
-        Dim FooterslnoH As Integer = 0
-        Dim useInitialDlgMsgE As Boolean = False
+        Dim rowSlno As Integer = 0
+        Dim timeTableSet As Boolean = False
 
         TblDrugLoc.Columns.Add("Slno")
         TblDrugLoc.Columns.Add("ItemSlno")
@@ -880,20 +867,19 @@ Public Class NS_DrugScheduling
                 Dim scheduleDate As DateTime
                 If DirectCast(BSctrl.FindControl("txt_FooterTime"), HtmlControls.HtmlInputText).Value <> "" Then
                     Dim scheduleTimeString As String = DirectCast(BSctrl.FindControl("txt_FooterTime"), HtmlControls.HtmlInputText).Value.ToString.ToUpper()
-                    Dim genFun As New GenFunction()
-                    genFun.ConvertToDate(scheduleTimeString, scheduleDate, "dd/MM/yyyy hh:mm tt")
+                    genFN.ConvertToDate(scheduleTimeString, scheduleDate, "dd/MM/yyyy hh:mm tt")
                 End If
 
                 tblPrevSchedDetail = objIPPrescriptionBLL.CheckGenericSchedule(Request("IPNo").ToString.Trim, DirectCast(BSctrl.FindControl("hdn_FooterGenericCode"), HtmlControls.HtmlInputHidden).Value, scheduleDate)
                 If tblPrevSchedDetail.Rows.Count > 0 Then
-                    Dim scheduleTilll As String
+                    Dim scheduleTill As String
                     Dim DisplayMsg As String
-                    scheduleTilll = ""
+                    scheduleTill = ""
                     If hdnScheduleAlert.Value = "" Then
                         If Not IsDBNull(tblPrevSchedDetail.Rows(0).Item("ptd_date")) Then
-                            scheduleTilll = fDate.GetDateString(tblPrevSchedDetail.Rows(0).Item("ptd_date"), "dd/MM/yyyy hh:mm:ss tt")
+                            scheduleTill = genFN.GetDateString(tblPrevSchedDetail.Rows(0).Item("ptd_date"), "dd/MM/yyyy hh:mm:ss tt")
                         End If
-                        DisplayMsg = "This generic is already Scheduled for this patient till " + scheduleTilll + "  by Dr." & tblPrevSchedDetail.Rows(0).Item("Doc_Name") & ". Do you want to continue?"
+                        DisplayMsg = "This generic is already Scheduled for this patient till " + scheduleTill + "  by Dr." & tblPrevSchedDetail.Rows(0).Item("Doc_Name") & ". Do you want to continue?"
                         divconfirmation.InnerText = DisplayMsg
                         genFN.RunScript(Me, "$('#divconfirmation').text('" + HttpUtility.JavaScriptStringEncode(DisplayMsg) + "');", False)
                         genFN.RunScript(Me, "ShowDialogSchedule();", False)
@@ -914,8 +900,8 @@ Public Class NS_DrugScheduling
                     For i = 0 To Rptr_DrugSchedule.Items.Count - 1
 
                         DrugDataRow = TblDrugLoc.NewRow()
-                        FooterslnoH = FooterslnoH + 1
-                        DrugDataRow("slno") = FooterslnoH
+                        rowSlno = rowSlno + 1
+                        DrugDataRow("slno") = rowSlno
                         DrugDataRow("ItemSlno") = DirectCast(.Items(i).FindControl("hdnItemId"), HtmlControls.HtmlInputHidden).Value
                         DrugDataRow("DbSerialNo") = DirectCast(.Items(i).FindControl("hdnDBSerialNo"), HtmlControls.HtmlInputHidden).Value
                         DrugDataRow("ItemOrder") = DirectCast(.Items(i).FindControl("hdnItemOrder"), HtmlControls.HtmlInputHidden).Value
@@ -953,23 +939,23 @@ Public Class NS_DrugScheduling
                         DrugDataRow("OnceOnly") = DirectCast(.Items(i).FindControl("hdnOnceOnly"), HtmlControls.HtmlInputHidden).Value
                         DrugDataRow("ExternalMedicine") = DirectCast(.Items(i).FindControl("hdnExternalMedicine"), HtmlControls.HtmlInputHidden).Value
 
-                        FutertotalRecords = DrugDataRow("ItemSlno")
+                        lastItemSlno = DrugDataRow("ItemSlno")
                         TblDrugLoc.Rows.Add(DrugDataRow)
 
                     Next
 
                     'Footer Control
                     Dim footerDr As Control = .Controls(.Controls.Count - 1).Controls(0)
-                    Dim testDr As DataRow() = TblDrugLoc.Select("ItemSlno='" & DirectCast(footerDr.FindControl("hdn_FooterItemSlno"), HtmlControls.HtmlInputHidden).Value & "'")
-                    If testDr.Count() <> 0 Then
+                    Dim matchingRows As DataRow() = TblDrugLoc.Select("ItemSlno='" & DirectCast(footerDr.FindControl("hdn_FooterItemSlno"), HtmlControls.HtmlInputHidden).Value & "'")
+                    If matchingRows.Count() <> 0 Then
                         DrugDataRow = TblDrugLoc.Select("ItemSlno='" & DirectCast(footerDr.FindControl("hdn_FooterItemSlno"), HtmlControls.HtmlInputHidden).Value & "'").FirstOrDefault
                     Else
-                        testDr = TblDrugLoc.Select("MedCode='" & DirectCast(footerDr.FindControl("hdn_FooterMedCode"), HtmlControls.HtmlInputHidden).Value & "' AND GenericCode='" & DirectCast(footerDr.FindControl("hdn_FooterGenericCode"), HtmlControls.HtmlInputHidden).Value & "' and ItemCancel <> 'C'")
-                        If testDr.Count() = 0 Then
+                        matchingRows = TblDrugLoc.Select("MedCode='" & DirectCast(footerDr.FindControl("hdn_FooterMedCode"), HtmlControls.HtmlInputHidden).Value & "' AND GenericCode='" & DirectCast(footerDr.FindControl("hdn_FooterGenericCode"), HtmlControls.HtmlInputHidden).Value & "' and ItemCancel <> 'C'")
+                        If matchingRows.Count() = 0 Then
                             DrugDataRow = TblDrugLoc.NewRow()
-                            FooterslnoH = FooterslnoH + 1
-                            DrugDataRow("SlNo") = FooterslnoH
-                            DrugDataRow("ItemSlno") = FutertotalRecords + 1
+                            rowSlno = rowSlno + 1
+                            DrugDataRow("SlNo") = rowSlno
+                            DrugDataRow("ItemSlno") = lastItemSlno + 1
                         Else
                             genFN.RunScript(Me, "ShowError('Warning','Entry already added');", False)
                             DirectCast(footerDr.FindControl("txt_FooterMedName"), HtmlControls.HtmlInputText).Focus()
@@ -1014,8 +1000,8 @@ Public Class NS_DrugScheduling
                     DrugDataRow("External") = DirectCast(footerDr.FindControl("chk_FooterExtrMed"), HtmlControls.HtmlInputCheckBox).Checked
                     DrugDataRow("OnceOnly") = DirectCast(footerDr.FindControl("chk_FooterOneTime"), HtmlControls.HtmlInputCheckBox).Checked
                     DrugDataRow("ExternalMedicine") = DirectCast(footerDr.FindControl("hdnFootExternalMedicine"), HtmlControls.HtmlInputHidden).Value
-                    testDr = TblDrugLoc.Select("MedCode='" & DirectCast(footerDr.FindControl("hdn_FooterMedCode"), HtmlControls.HtmlInputHidden).Value & "' AND GenericCode='" & DirectCast(footerDr.FindControl("hdn_FooterGenericCode"), HtmlControls.HtmlInputHidden).Value & "'  and ItemCancel <> 'C'")
-                    If testDr.Count() = 0 Then
+                    matchingRows = TblDrugLoc.Select("MedCode='" & DirectCast(footerDr.FindControl("hdn_FooterMedCode"), HtmlControls.HtmlInputHidden).Value & "' AND GenericCode='" & DirectCast(footerDr.FindControl("hdn_FooterGenericCode"), HtmlControls.HtmlInputHidden).Value & "'  and ItemCancel <> 'C'")
+                    If matchingRows.Count() = 0 Then
                         TblDrugLoc.Rows.Add(DrugDataRow)
                     End If
                     footerDr = Nothing
@@ -1115,9 +1101,9 @@ Public Class NS_DrugScheduling
 
                     For i = 0 To Rptr_DrugSchedule.Items.Count - 1
                         DrugDataRow = TblDrugLoc.NewRow()
-                        FooterslnoH = FooterslnoH + 1
+                        rowSlno = rowSlno + 1
 
-                        DrugDataRow("slno") = FooterslnoH
+                        DrugDataRow("slno") = rowSlno
                         DrugDataRow("ItemSlno") = DirectCast(.Items(i).FindControl("hdnItemId"), HtmlControls.HtmlInputHidden).Value
                         DrugDataRow("DbSerialNo") = DirectCast(.Items(i).FindControl("hdnDBSerialNo"), HtmlControls.HtmlInputHidden).Value
                         DrugDataRow("ItemOrder") = DirectCast(.Items(i).FindControl("hdnItemOrder"), HtmlControls.HtmlInputHidden).Value
@@ -1157,7 +1143,7 @@ Public Class NS_DrugScheduling
                         DrugDataRow("OnceOnly") = DirectCast(.Items(i).FindControl("hdnOnceOnly"), HtmlControls.HtmlInputHidden).Value
                         DrugDataRow("ExternalMedicine") = DirectCast(.Items(i).FindControl("hdnExternalMedicine"), HtmlControls.HtmlInputHidden).Value
 
-                        FutertotalRecords = DrugDataRow("ItemSlno")
+                        lastItemSlno = DrugDataRow("ItemSlno")
                         TblDrugLoc.Rows.Add(DrugDataRow)
 
                     Next
@@ -1228,11 +1214,11 @@ Public Class NS_DrugScheduling
                         Dim DosageTimeSplit() As String
 
                         DosageTimeSplit = DirectCast(BSctrl.FindControl("hdn_FooterDoseTime"), HtmlControls.HtmlInputHidden).Value.Split(","c)
-                        Dim index2 As Integer
+                        Dim timeIndex As Integer
                         Dim dtScheduleTime As Date
 
-                        For index2 = 0 To DosageTimeSplit.Count - 1
-                            genFN.ConvertToDate(DosageTimeSplit.ElementAt(index2), dtScheduleTime, "dd/MM/yyyy hh:mm tt")
+                        For timeIndex = 0 To DosageTimeSplit.Count - 1
+                            genFN.ConvertToDate(DosageTimeSplit.ElementAt(timeIndex), dtScheduleTime, "dd/MM/yyyy hh:mm tt")
                             DtSplitTimeList.Add(dtScheduleTime)
                         Next
 
@@ -1271,24 +1257,22 @@ Public Class NS_DrugScheduling
                         tblTimeTable.Clear()
                         Dim slno As Integer = 0
                         Dim DtSplitTimeList As List(Of DateTime) = New List(Of DateTime)
-                        Dim serializer As New JavaScriptSerializer()
                         If Not String.IsNullOrEmpty(DirectCast(BSctrl.FindControl("hdn_FooterDoseTime"), HtmlControls.HtmlInputHidden).Value) Then
                             Dim DosageTimeSplit() As String
 
                             DosageTimeSplit = DirectCast(BSctrl.FindControl("hdn_FooterDoseTime"), HtmlControls.HtmlInputHidden).Value.Split(","c)
-                            Dim index2 As Integer
+                            Dim timeIndex As Integer
                             Dim dtScheduleTime As Date
 
-                            For index2 = 0 To DosageTimeSplit.Count - 1
-                                genFN.ConvertToDate(DosageTimeSplit.ElementAt(index2), dtScheduleTime, "dd/MM/yyyy hh:mm tt")
+                            For timeIndex = 0 To DosageTimeSplit.Count - 1
+                                genFN.ConvertToDate(DosageTimeSplit.ElementAt(timeIndex), dtScheduleTime, "dd/MM/yyyy hh:mm tt")
                                 DtSplitTimeList.Add(dtScheduleTime)
                             Next
                         End If
 
                         Dim ScheduleTime As String = ""
-                        Dim tf As String = DirectCast(BSctrl.FindControl("txt_FooterTime"), HtmlControls.HtmlInputText).Value.ToString.ToUpper()
-                        genFN.ConvertToDate(tf, DtCurDate, "dd/MM/yyyy hh:mm tt")
-                        Dim datalist As New ArrayList
+                        Dim timeText As String = DirectCast(BSctrl.FindControl("txt_FooterTime"), HtmlControls.HtmlInputText).Value.ToString.ToUpper()
+                        genFN.ConvertToDate(timeText, DtCurDate, "dd/MM/yyyy hh:mm tt")
                         While objDr.Read() = True
                             rowDrugFrequency = tblTimeTable.NewRow()
                             rowDrugFrequency("FreqId") = slno
@@ -1301,23 +1285,22 @@ Public Class NS_DrugScheduling
                                 ScheduleTime = ScheduleTime & rowDrugFrequency("FreqTime")
                             Else
 
-                                Dim tf2 As String = objDr("FMN_TIME")
+                                Dim frequencyTime As String = objDr("FMN_TIME")
                                 Dim dtFrequencyTime As Date
 
-                                genFN.ConvertToDate(DtCurDate.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture) + " " + tf2, dtFrequencyTime, "dd/MM/yyyy hh:mm tt")
-                                tf = dtFrequencyTime.ToString("dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
+                                genFN.ConvertToDate(DtCurDate.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture) + " " + frequencyTime, dtFrequencyTime, "dd/MM/yyyy hh:mm tt")
+                                timeText = dtFrequencyTime.ToString("dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
                                 If DirectCast(BSctrl.FindControl("txt_FooterDosage"), HtmlControls.HtmlInputText).Value.Trim().ToUpper() = "STAT" And slno = 0 Then
-                                    tf = Date.Now.AddMinutes(2).ToString("dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
-                                    rowDrugFrequency("FreqTime") = tf
+                                    timeText = Date.Now.AddMinutes(2).ToString("dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
+                                    rowDrugFrequency("FreqTime") = timeText
                                 Else
-                                    rowDrugFrequency("FreqTime") = tf
+                                    rowDrugFrequency("FreqTime") = timeText
                                 End If
-                                datalist.Add(tf)
 
                                 If ScheduleTime <> "" Then
                                     ScheduleTime = ScheduleTime + ","
                                 End If
-                                ScheduleTime = ScheduleTime + tf
+                                ScheduleTime = ScheduleTime + timeText
                             End If
                             slno = slno + 1
                             tblTimeTable.Rows.Add(rowDrugFrequency)
@@ -1325,13 +1308,10 @@ Public Class NS_DrugScheduling
 
                         If objDr.HasRows = False Then
                             If DirectCast(BSctrl.FindControl("txt_FooterDosage"), HtmlControls.HtmlInputText).Value.Trim().ToUpper() = "STAT" Then
-                                Dim CurrentDateTime As String = Date.Now.ToString("dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
-                                ScheduleTime = CurrentDateTime
-                                datalist.Add(ScheduleTime)
+                                ScheduleTime = Date.Now.ToString("dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
                             End If
                         End If
 
-                        Dim jsonString As String = serializer.Serialize(datalist)
                         DirectCast(BSctrl.FindControl("hdn_FooterDoseTime"), HtmlControls.HtmlInputHidden).Value = ScheduleTime
 
                     End If
@@ -1342,7 +1322,7 @@ Public Class NS_DrugScheduling
                     If hdnFreqSelection.Value <> "C" And hdnFreqSelection.Value <> "D" Then
                         genFN.RunScript(Me, "FrequenctSetDiv();", False)
                     End If
-                    useInitialDlgMsgE = True
+                    timeTableSet = True
 
                 End If
                 If hdnFreqSelection.Value = "C" Then
@@ -1352,18 +1332,16 @@ Public Class NS_DrugScheduling
                 End If
                 hdnFreqSelection.Value = ""
                 genFN.RunScript(Me, "$('#hdnFreqSelection').val('');", False)
-                BSctrl = Nothing
-                Dim BSctrl2 As Control = Rptr_DrugSchedule.Controls(Rptr_DrugSchedule.Controls.Count - 1).Controls(0)
-                If DirectCast(BSctrl2.FindControl("hdn_FooterCateg"), HtmlControls.HtmlInputHidden).Value = "I" Then
+                If DirectCast(BSctrl.FindControl("hdn_FooterCateg"), HtmlControls.HtmlInputHidden).Value = "I" Then
                     hdnActionState.Value = "InsulDropFreqencyTimeSet"
                     genFN.RunScript(Me, "InsulDropFrequenctSetDiv()", False)
                 Else
                     hdnActionState.Value = "FreqencyTimeSet"
-                    If useInitialDlgMsgE = False Then
+                    If timeTableSet = False Then
                         genFN.RunScript(Me, "FrequenctSetDiv()", False)
                     End If
                 End If
-                BSctrl2 = Nothing
+                BSctrl = Nothing
 
         End Select
         genFN.RunScript(Me, "ResetRepeaters();", False)
@@ -1429,7 +1407,6 @@ Public Class NS_DrugScheduling
 
     Protected Sub Rptr_TimeTable_ItemCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.RepeaterCommandEventArgs) Handles Rptr_TimeTable.ItemCommand
         Dim tblTimeTable As New DataTable
-        Dim genFn As New GenFunction()
 
         tblTimeTable.Columns.Add("FreqId")
         tblTimeTable.Columns.Add("FreqName")
@@ -1438,13 +1415,11 @@ Public Class NS_DrugScheduling
         Select Case e.CommandName
             Case "AddRow"
                 ' Fetch  frequency 
-                Dim datalist As New ArrayList
                 Dim ScheduleTime As String = ""
                 Dim slno As Integer
                 With Rptr_TimeTable
 
                     For slno = 0 To Rptr_TimeTable.Items.Count - 1
-                        datalist.Add(DirectCast(.Items(slno).FindControl("txtFreqTime"), HtmlControls.HtmlInputText).Value)
 
                         If ScheduleTime <> "" Then
                             ScheduleTime = ScheduleTime + ","

@@ -1,12 +1,6 @@
-Imports System.Web.Caching
-Imports System.Web.SessionState
-Imports System.Web.Security
-Imports System.Web.Profile
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
-Imports Cylaza.Sysatro.CAS.Domain
-Imports Cylaza.Sysatro.CAS.Core
 
 Namespace ASP
 Partial Public Class ns_drugscheduling_aspx

@@ -1,4 +1,3 @@
-Imports System.Globalization
 Imports System.Web
 Imports Cylaza.Sysatro.CAS.Domain
 Imports Mono.Data.Sqlite

@@ -430,7 +430,7 @@ Partial Public Class ns_drugscheduling_aspx
         For index As Integer = 0 To columns.Length - 1
             __ctrl.SetDataBoundString(index, System.Convert.ToString(Container.DataItem(columns(index)), System.Globalization.CultureInfo.CurrentCulture))
         Next
-        __ctrl.SetDataBoundString(12, System.Convert.ToString(IIf(Container.DataItem("PDC_BROUGHTDRUG") = "Y", "<span class='Legend LGShadow Priority' title='Brought Drug' style='float:none;background-color:rgba(243,101,5,1);color:white;padding: 2px; width: 16px; height: 16px;font-size:8px;font-weight:bold;'>BD</span>", ""), System.Globalization.CultureInfo.CurrentCulture))
+        __ctrl.SetDataBoundString(columns.Length, System.Convert.ToString(IIf(Container.DataItem("PDC_BROUGHTDRUG") = "Y", "<span class='Legend LGShadow Priority' title='Brought Drug' style='float:none;background-color:rgba(243,101,5,1);color:white;padding: 2px; width: 16px; height: 16px;font-size:8px;font-weight:bold;'>BD</span>", ""), System.Globalization.CultureInfo.CurrentCulture))
 
     End Sub
 
